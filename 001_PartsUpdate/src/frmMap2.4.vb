@@ -504,9 +504,9 @@ Partial Public Class frmMap2
                 oWhse.StandardCost = 0
             End If
             lrow = oWhse.Add()
-            ' A failed warehouse add sets bError, but the import of this part carries on into the
+            ' A failed warehouse add sets bErrors, but the import of this part carries on into the
             ' supplier step.
-            If lrow = 0 Then bError = True
+            If lrow = 0 Then bErrors = True
 
         End If
 
@@ -581,7 +581,7 @@ Partial Public Class frmMap2
                 If oSupp.IsPrimary = "Y" Then oSupp.ClearPrimarySupplier()
                 lrow = oSupp.Supplier_ADD()
                 If lrow = 0 Then
-                    bError = True
+                    bErrors = True
                     LAS("writeline", "ERROR New Supplier NOT created")
                 Else
                     LAS("WriteLine", "New supplier added")
