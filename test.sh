@@ -1,18 +1,10 @@
 #!/usr/bin/env bash
-# Builds PartsUpdate, CalteLin and the stand-ins in stubs/, starts the stand-ins, and runs every
-# test under Mono. Ends with one line "N passed, N failed" and exits non-zero when a test fails.
+# Builds everything (build.sh), starts the stand-ins in stubs/ on a fresh data folder, and runs
+# every test under Mono. Ends with one line "N passed, N failed" and exits non-zero when a test fails.
 set -u
 cd "$(dirname "$0")"
-root=$(pwd)
-need=""
-command -v mono >/dev/null || need="$need mono-complete"
-command -v Xvfb >/dev/null || need="$need xvfb"
-if [ -n "$need" ]; then
-  apt-get update -qq && DEBIAN_FRONTEND=noninteractive apt-get install -y -qq $need >/dev/null || exit 1
-fi
-for p in 001_PartsUpdate/PartsUpdate.Tests 002_CalteLin/CalteLin.Tests; do
-  dotnet build -nologo -v q "$p" || exit 1
-done
+./build.sh || exit 1
+. stubs/standins.sh
 
 pids=()
 trap 'kill "${pids[@]}" 2>/dev/null' EXIT
@@ -21,7 +13,7 @@ if [ -z "${DISPLAY:-}" ]; then
   Xvfb $DISPLAY -screen 0 1280x1024x24 >/dev/null 2>&1 & pids+=($!)
 fi
 export TMPDIR=$(mktemp -d) MONO_IOMAP=all
-sleep 1
+start_standins "$TMPDIR/data"
 
 runner=$(ls ~/.nuget/packages/xunit.runner.console/2.9.3/tools/net472/xunit.console.exe)
 passed=0; failed=0

@@ -1,0 +1,16 @@
+#!/usr/bin/env bash
+# Builds everything (build.sh) and starts PartsUpdate under Mono, on Xvfb :94 when there is no
+# display, with the SQL Server and catalog stand-ins; their data is kept in stubs/data. Arguments
+# go to PartsUpdate (/d, /v).
+set -u
+cd "$(dirname "$0")"
+./build.sh || exit 1
+. stubs/standins.sh
+pids=()
+trap 'kill "${pids[@]}" 2>/dev/null' EXIT
+if [ -z "${DISPLAY:-}" ]; then
+  export DISPLAY=:94
+  Xvfb $DISPLAY -screen 0 1280x1024x24 >/dev/null 2>&1 & pids+=($!)
+fi
+start_standins "$PWD/stubs/data"
+cd 001_PartsUpdate/src/bin/Debug/net48 && MONO_IOMAP=all mono PartsUpdate.exe "$@"
