@@ -9,7 +9,7 @@ Public Class ValueTests
 
     <Fact>
     Sub ChkVal_AcceptsYOrNInAnyCaseAndLogsOtherValuesAsN()
-        TestLog.Open()
+        TestHelpers.Open()
         Assert.Equal("Y", chkVal("y", "P1", "Inactive"))
         Assert.Equal("N", chkVal("n", "P1", "Inactive"))
         Assert.Equal("N", chkVal("maybe", "P1", "Inactive"))
