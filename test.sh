@@ -19,7 +19,7 @@ runner=$(ls ~/.nuget/packages/xunit.runner.console/2.9.3/tools/net472/xunit.cons
 passed=0; failed=0
 for t in 001_PartsUpdate/PartsUpdate.Tests/bin/Debug/net48/PartsUpdate.Tests.dll \
          002_CalteLin/CalteLin.Tests/bin/Debug/net48/CalteLin.Tests.dll; do
-  (cd "$(dirname "$t")" && mono "$runner" "$(basename "$t")" -noshadow -parallel none -xml "$TMPDIR/result.xml")
+  (cd "$(dirname "$t")" && timeout 900 mono "$runner" "$(basename "$t")" -noshadow -parallel none -xml "$TMPDIR/result.xml")
   if [ -f "$TMPDIR/result.xml" ]; then
     line=$(grep -o '<assembly [^>]*>' "$TMPDIR/result.xml")
     passed=$((passed + $(echo "$line" | sed 's/.* passed="\([0-9]*\)".*/\1/')))
