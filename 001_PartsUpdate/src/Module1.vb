@@ -117,14 +117,14 @@ Module Module1
         Dim n As Short
 
         LAS("WriteLine", "Beginning PSA Parse :" & sSo)
-        n = sSo.ToUpper.IndexOf(";DATA SOURCE")
+        n = (";" & sSo).ToUpper.IndexOf(";DATA SOURCE")
         If n = -1 Then
             MsgBox("Can't parse PSA connection.")
             End
         Else
             ' Keeps the text from "Data Source" on: "Provider=x;Data Source=srv;..." becomes "Data
-            ' Source=srv;...".
-            sSo = sSo.Substring(n + 1)
+            ' Source=srv;...", and a string that starts with "Data Source" stays as it is.
+            sSo = sSo.Substring(n)
         End If
         n = sSo.ToUpper.IndexOf("OLE DB")
         If n > -1 Then

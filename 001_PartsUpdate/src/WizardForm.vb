@@ -71,6 +71,7 @@ Public Class WizardForm
                 wizStep = 3
                 panelShow()
             Case 3
+                bPSA = optPSA.Checked
                 ' Only workbooks are exported here; a CSV file chosen in step 3 is used as it is.
                 If optExcel.Checked AndAlso LCase(sFile.Substring(sFile.Length - 3, 3)) <> "csv" Then
                     MakeCSV()
@@ -126,7 +127,6 @@ Public Class WizardForm
                 MsgBox("Not compatible database version!!!")
                 bOK = False
             End If
-            If optPSA.Checked Then bPSA = True
             dr.Close()
         Catch
             LAS("WriteLine", "Choose Database - " & Err.Number & " " & Err.Description)

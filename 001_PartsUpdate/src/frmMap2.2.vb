@@ -58,7 +58,8 @@ Partial Public Class frmMap2
 
         Using oComm As New SqlClient.SqlCommand(sPSAquery, oConn)
             rPSA = oComm.ExecuteReader
-
+            ReDim SourceFields(rPSA.FieldCount - 1)
+            ReDim asData(rPSA.FieldCount - 1)
 
             ' Read moves to the first row, but only GetName is used, so the column list comes out
             ' the same even when the query returns no rows.
@@ -66,8 +67,7 @@ Partial Public Class frmMap2
             LAS("WriteLine", "Loading PSA columns:")
             For iColumn = 0 To rPSA.FieldCount - 1 Step 1
                 sTemp = Trim(rPSA.GetName(iColumn))
-                ' Writes into SourceFields by index, so the array must already have at least
-                ' FieldCount slots.
+                ' SourceFields and asData were sized above to one slot per column.
                 SourceFields(iColumn) = sTemp
                 LAS("WriteLine", vbTab + sTemp)
             Next
@@ -262,8 +262,8 @@ Partial Public Class frmMap2
         fm.InitSource()
     End Sub
     Private Sub Exiting()
-        csvFile.Close()
-        csvFile.Dispose()
+        csvFile?.Close()
+        csvFile?.Dispose()
         ' "&Done" is the button text once a run has finished, with the ampersand marking the
         ' access key. Any other text counts as a cancel, and only then is the error log flushed
         ' here.

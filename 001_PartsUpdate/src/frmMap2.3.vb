@@ -38,6 +38,11 @@ Partial Public Class frmMap2
         Call GetInSetup()
 
         If bPSA = True Then
+            ' The rows get a reader and connection of their own, because the classes run their
+            ' commands on oConn while the rows are read.
+            Dim oPSAConn As New SqlClient.SqlConnection(sConn)
+            oPSAConn.Open()
+            rPSA = New SqlClient.SqlCommand(sPSAquery, oPSAConn).ExecuteReader(CommandBehavior.CloseConnection)
             'Determine end of file if bPSA=true
             bEOF = Not rPSA.Read()
         Else

@@ -8,10 +8,10 @@ Partial Public Class frmMap2
     Private components As System.ComponentModel.IContainer
 
     ''' <summary>
-    ''' Field initializers run before InitializeComponent, so this file is opened as soon as the
-    ''' form is constructed.
+    ''' Field initializers run before InitializeComponent, so on the CSV path this file is opened as
+    ''' soon as the form is constructed. The PSA path reads no file.
     ''' </summary>
-    Dim csvFile As StreamReader = New StreamReader(sFile)
+    Dim csvFile As StreamReader = If(bPSA, Nothing, New StreamReader(sFile))
     Dim oConn As SqlClient.SqlConnection = New SqlClient.SqlConnection()
     Dim bComplete As Boolean = False
     Dim qty As Decimal = 0
