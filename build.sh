@@ -15,4 +15,5 @@ for p in 001_PartsUpdate/PartsUpdate.Tests 002_CalteLin/CalteLin.Tests stubs/Sql
 done
 for out in 001_PartsUpdate/src/bin/Debug/net48 001_PartsUpdate/PartsUpdate.Tests/bin/Debug/net48; do
   cp stubs/ExcelStandIn/bin/Debug/net48/*.dll stubs/PartUpdaterBarcode/bin/Debug/net48/PartUpdaterBarcode.exe "$out/"
+  chmod +x "$out/PartUpdaterBarcode.exe"
 done

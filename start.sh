@@ -13,4 +13,6 @@ if [ -z "${DISPLAY:-}" ]; then
   Xvfb $DISPLAY -screen 0 1280x1024x24 >/dev/null 2>&1 & pids+=($!)
 fi
 start_standins "$PWD/stubs/data"
-cd 001_PartsUpdate/src/bin/Debug/net48 && MONO_IOMAP=all mono PartsUpdate.exe "$@"
+# Windows finds PartUpdaterBarcode.exe in the program's folder; Mono looks in the current folder
+# (which the file dialogs change) and on the PATH.
+cd 001_PartsUpdate/src/bin/Debug/net48 && PATH="$PWD:$PATH" MONO_IOMAP=all mono PartsUpdate.exe "$@"
