@@ -29,3 +29,38 @@ Module TestHelpers
         End Using
     End Function
 End Module
+
+''' <summary>
+''' Answers the modal dialogs that a form opens while the action runs: a file dialog gets the path
+''' typed into its focused file name box and accepted, and a message box is closed.
+''' </summary>
+Module Dialogs
+    Sub Answer(ByVal sPath As String, ByVal action As Action)
+        Dim timer As New Timer With {.Interval = 300}
+        AddHandler timer.Tick,
+            Sub()
+                For Each dialog As Form In Application.OpenForms.Cast(Of Form)().Where(Function(f) f.Modal).ToList()
+                    Dim controls = AllControls(dialog)
+                    Dim accept = controls.OfType(Of Button)().FirstOrDefault(Function(b) b.Text.Contains("Open") Or b.Text.Contains("Save"))
+                    If accept IsNot Nothing Then
+                        dialog.ActiveControl.Text = sPath
+                        accept.PerformClick()
+                    Else
+                        dialog.Close()
+                    End If
+                Next
+            End Sub
+        timer.Start()
+        action()
+        timer.Dispose()
+    End Sub
+
+    Private Function AllControls(ByVal parent As Control) As List(Of Control)
+        Dim result As New List(Of Control)
+        For Each child As Control In parent.Controls
+            result.Add(child)
+            result.AddRange(AllControls(child))
+        Next
+        Return result
+    End Function
+End Module

@@ -345,9 +345,10 @@ Order by ac.Account_Code
         End Select
     End Sub
 
-    Private Sub cboSource_TextChanged(sender As Object, e As EventArgs) Handles cboSource.TextChanged
+    Private Sub cboSource_TextChanged(sender As Object, e As EventArgs) Handles cboSource.SelectedIndexChanged
         ' Picking a column ticks the update box, but clearing it does not untick it. The host is
-        ' told of every change, blank included.
+        ' told of every change, blank included. Mono reports a list's selection only as an index
+        ' change.
         If Not cboSource.Text = "" Then
             chkUpdate.Checked = True
         End If
