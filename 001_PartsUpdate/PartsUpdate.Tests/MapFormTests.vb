@@ -50,4 +50,81 @@ Public Class MapFormTests
         Assert.Equal("Dome camera", Scalar("select Description from IN_Part where Part_Code = 'CAM-100'"))
         Assert.Equal(0L, CLng(Scalar("select count(*) from IN_Part where Part_Code = 'NOPE-1'")))
     End Sub
+
+    <Fact>
+    Sub AddNew_WritesEveryRowOfTheNewPartAndCreatesMissingLookups()
+        Using form = OpenForm("Part Code,Description,Cost,Manufacturer,Product Line,Supplier", "NEW-900,New keypad,20.00,NEWMAKER,NEWLINE,WIRECO")
+            form.optAddNew.Checked = True
+            For Each mapping In {form.FieldMapper1, form.FieldMapper2, form.FieldMapper16, form.FieldMapper21, form.FieldMapper20, form.FieldMapper17}.Zip(
+                    {"Part Code", "Description", "Cost", "Manufacturer", "Product Line", "Supplier"}, Function(m, c) Tuple.Create(m, c))
+                mapping.Item1.Source = mapping.Item2
+            Next
+            form.FieldMapper4.DefaultEntry = "N"
+            form.FieldMapper8.DefaultEntry = "Y"
+            form.FieldMapper11.DefaultEntry = "Y"
+            form.FieldMapper14.DefaultEntry = "Active"
+            form.FieldMapper15.DefaultEntry = "PARTS : Parts"
+            form.FieldMapper17.DefaultEntry = "SUPPLY1 : Alarm Supply House"
+            form.FieldMapper20.DefaultEntry = "CAM : Cameras"
+            form.FieldMapper21.DefaultEntry = "ACME : Acme Devices"
+            form.FieldMapper27.DefaultEntry = "5100 : Purchase Price Variance"
+            RunUpdate(form)
+        End Using
+        Assert.False(bErrors)
+        Dim partId = CLng(Scalar("select Part_Id from IN_Part p inner join IN_Manufacturer m on p.Manufacturer_Id = m.Manufacturer_Id " &
+                                 "inner join IN_Product_Line l on p.Product_Line_Id = l.Product_Line_Id " &
+                                 "where Part_Code = 'NEW-900' and Manufacturer_Code = 'NEWMAKER' and Product_Line_Code = 'NEWLINE'"))
+        For Each table In {"IN_Part_Unit", "IN_Part_Userdef", "IN_Inventory"}
+            Assert.Equal(1L, CLng(Scalar("select count(*) from " & table & " where Part_Id = @p0", partId)))
+        Next
+        Assert.Equal("Y", Scalar("select Is_Primary from IN_Part_Supplier s inner join AP_Vendor v on s.Vendor_Id = v.Vendor_Id " &
+                                 "where Part_Id = @p0 and Vendor_Code = 'WIRECO' and Cost = 20", partId))
+    End Sub
+
+    <Fact>
+    Sub Layout_SavedAndLoadedIntoAFreshFormRestoresOptionsAndMappings()
+        Dim layout = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString() & ".txt")
+        Using form = OpenForm("Part Code,Description,Supplier")
+            form.optManufacturerCode.Checked = True
+            form.chkPriceDefault.Checked = False
+            form.FieldMapper2.Source = "Description"
+            form.FieldMapper17.Source = "Supplier"
+            form.FieldMapper6.DefaultEntry = "1.6"
+            Dialogs.Answer(layout, Sub() form.cmdSave.PerformClick())
+        End Using
+        Using form = OpenForm("Part Code,Description,Supplier")
+            Dialogs.Answer(layout, Sub() form.cmdLoad.PerformClick())
+            Assert.True(form.optManufacturerCode.Checked)
+            Assert.False(form.chkPriceDefault.Checked)
+            Assert.Equal({"Description", "Supplier", ""}, {form.FieldMapper2.Source, form.FieldMapper17.Source, form.FieldMapper3.Source})
+            Assert.True(form.FieldMapper17.UpdateIt)
+            Assert.Equal("1.6", form.FieldMapper6.DefaultEntry)
+        End Using
+    End Sub
+
+    <Fact>
+    Sub GetNewData_TakesTheColumnOrElseTheDefault()
+        Using form = OpenForm("Part Code,Description,Sales Price")
+            CSV.ParseFields("CAM-100,,12.50")
+            form.FieldMapper10.Source = "Sales Price"
+            form.FieldMapper9.Source = "Description"
+            form.FieldMapper6.DefaultEntry = "1.6"
+            form.FieldMapper6.Source = "Description"
+            Assert.Equal("12.5", form.GetNewData(form.FieldMapper10, 4))
+            Assert.Equal("", form.GetNewData(form.FieldMapper9, 50))
+            Assert.Equal("1.6", form.GetNewData(form.FieldMapper6, 25))
+            Assert.Equal("", form.GetNewData(form.FieldMapper12, 25))
+        End Using
+    End Sub
+
+    <Fact>
+    Sub SaveLog_WritesTheLogTextToTheChosenFile()
+        Dim logFile = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString() & ".txt")
+        Using form = OpenForm("Part Code")
+            form.txtLog.Text = "Update operation started"
+            form.TabMap.SelectedTab = form.TabLog
+            Dialogs.Answer(logFile, Sub() form.cmdSaveLog.PerformClick())
+        End Using
+        Assert.Equal("Update operation started" & Environment.NewLine, File.ReadAllText(logFile))
+    End Sub
 End Class
