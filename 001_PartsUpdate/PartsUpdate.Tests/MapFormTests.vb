@@ -47,7 +47,7 @@ Public Class MapFormTests
         End Using
         Assert.False(bErrors)
         Assert.Equal("Wire 22/4 shielded", Scalar("select Description from IN_Part where Part_Code = 'WIRE-22'"))
-        Assert.Equal("Dome camera", Scalar("select Description from IN_Part where Part_Code = 'CAM-100'"))
+        Assert.Equal("Door contact", Scalar("select Description from IN_Part where Part_Code = 'DOOR-200'"))
         Assert.Equal(0L, CLng(Scalar("select count(*) from IN_Part where Part_Code = 'NOPE-1'")))
     End Sub
 
