@@ -8,10 +8,7 @@ cd "$(dirname "$0")"
 . stubs/standins.sh
 pids=()
 trap 'kill "${pids[@]}" 2>/dev/null' EXIT
-if [ -z "${DISPLAY:-}" ]; then
-  export DISPLAY=:94
-  Xvfb $DISPLAY -screen 0 1280x1024x24 >/dev/null 2>&1 & pids+=($!)
-fi
+start_display 94
 start_standins "$PWD/stubs/data"
 # Windows finds PartUpdaterBarcode.exe in the program's folder; Mono looks in the current folder
 # (which the file dialogs change) and on the PATH.

@@ -8,10 +8,7 @@ cd "$(dirname "$0")"
 
 pids=()
 trap 'kill "${pids[@]}" 2>/dev/null' EXIT
-if [ -z "${DISPLAY:-}" ]; then
-  export DISPLAY=:93
-  Xvfb $DISPLAY -screen 0 1280x1024x24 >/dev/null 2>&1 & pids+=($!)
-fi
+start_display 93
 export TMPDIR=$(mktemp -d) MONO_IOMAP=all
 start_standins "$TMPDIR/data"
 
