@@ -23,6 +23,7 @@ Public Class MapFormTests
     <Fact>
     Sub Update_IsEnabledOnlyWhenRequiredFieldsAndDefaultsAreMet()
         Using form = OpenForm("Part Code,Description,Supplier")
+            Assert.Equal({"Part Code", "Description", "Supplier"}, form.lstFields.Items.Cast(Of String)())
             Assert.False(form.cmdUpdate.Enabled)
             form.FieldMapper1.Source = "Part Code"
             Assert.True(form.cmdUpdate.Enabled)
@@ -126,5 +127,20 @@ Public Class MapFormTests
             Dialogs.Answer(logFile, Sub() form.cmdSaveLog.PerformClick())
         End Using
         Assert.Equal("Update operation started" & Environment.NewLine, File.ReadAllText(logFile))
+    End Sub
+
+    <Fact>
+    Sub OpenBarcodes_RunsTheBarcodeUpdaterWithTheConnectionAfterAnUpdate()
+        Dim log = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "PartUpdaterBarcode.log")
+        File.Delete(log)
+        Using form = OpenForm("Part Code", "CAM-100")
+            form.chkBarCoding.Checked = True
+            form.FieldMapper1.Source = "Part Code"
+            RunUpdate(form)
+            Assert.Equal("Open Barcodes", form.cmdUpdate.Text)
+            Environment.CurrentDirectory = AppDomain.CurrentDomain.BaseDirectory
+            form.cmdUpdate.PerformClick()
+        End Using
+        Assert.Contains("Provider=SQLOLEDB.1;Persist Security Info=False;" & sConn, File.ReadAllText(log))
     End Sub
 End Class

@@ -65,6 +65,8 @@ Public Class WizardForm
         Select Case wizStep
             Case 1
                 chooseDatabase()
+                ' A database that could not be opened or whose version was refused keeps step 1.
+                If Not bOK Then Exit Sub
                 wizStep = 2
                 panelShow()
             Case 2
