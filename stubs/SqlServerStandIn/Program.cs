@@ -131,7 +131,6 @@ namespace SqlServerStandIn
     public class Session
     {
         private const Byte _SqlBatch = 0x01, _RpcRequest = 0x03, _Reply = 0x04, _Attention = 0x06, _Login = 0x10, _PreLogin = 0x12;
-        private static readonly Byte[] _Collation = { 0x09, 0x04, 0xD0, 0x00, 0x34 };
 
         private readonly TcpClient _Client;
         private readonly NetworkStream _Stream;
@@ -279,7 +278,7 @@ namespace SqlServerStandIn
             }
             _Connection = Program.Open(path);
             reply.EnvChange(1, Tokens.BVarChar(database), Tokens.BVarChar("master"), false);
-            reply.EnvChange(7, _Collation, new Byte[0], true);
+            reply.EnvChange(7, Tokens.Collation, new Byte[0], true);
             reply.EnvChange(4, Tokens.BVarChar(_PacketSize.ToString()), Tokens.BVarChar("4096"), false);
             var ack = new Tokens();
             ack.Byte(1);
@@ -507,7 +506,10 @@ namespace SqlServerStandIn
     /// </summary>
     public class Tokens
     {
-        private static readonly Byte[] _Collation = { 0x09, 0x04, 0xD0, 0x00, 0x34 };
+        /// <summary>
+        /// SQL_Latin1_General_CP1_CI_AS.
+        /// </summary>
+        public static readonly Byte[] Collation = { 0x09, 0x04, 0xD0, 0x00, 0x34 };
         private readonly MemoryStream _Buffer = new MemoryStream();
 
         public Int32 Length => (Int32)_Buffer.Length;
@@ -609,7 +611,7 @@ namespace SqlServerStandIn
                 case TdsType.Decimal: Bytes(0x6A, 17, 38, 4); break;
                 case TdsType.Float: Bytes(0x6D, 8); break;
                 case TdsType.DateTime: Bytes(0x6F, 8); break;
-                default: Bytes(0xE7); UShort(8000); Bytes(_Collation); break;
+                default: Bytes(0xE7); UShort(8000); Bytes(Collation); break;
             }
         }
 
