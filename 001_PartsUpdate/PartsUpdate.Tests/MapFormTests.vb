@@ -53,6 +53,24 @@ Public Class MapFormTests
     End Sub
 
     <Fact>
+    Sub Update_HaltsAtAFailingRowOnlyWhenHaltOnErrorsIsTicked()
+        For Each halt In {True, False}
+            Dim suffix = If(halt, " halted", " went on")
+            Using form = OpenForm("Part Code,Description,Date", "CAM-100,Camera" & suffix & ",not a date", "WIRE-22,Wire" & suffix & ",1/2/2026")
+                form.chkErrors.Checked = halt
+                form.FieldMapper1.Source = "Part Code"
+                form.FieldMapper2.Source = "Description"
+                form.FieldMapper46.Source = "Date"
+                form.FieldMapper46.DefaultEntry = "1/1/2026"
+                RunUpdate(form)
+                Assert.EndsWith("Parts updated with errors. Check " & LogFile & " for details.", form.txtStatus.Text)
+            End Using
+            Assert.True(bErrors)
+            Assert.Equal(Not halt, "Wire" & suffix = CStr(Scalar("select Description from IN_Part where Part_Code = 'WIRE-22'")))
+        Next
+    End Sub
+
+    <Fact>
     Sub AddNew_WritesEveryRowOfTheNewPartAndCreatesMissingLookups()
         Using form = OpenForm("Part Code,Description,Cost,Manufacturer,Product Line,Supplier", "NEW-900,New keypad,20.00,NEWMAKER,NEWLINE,WIRECO")
             form.optAddNew.Checked = True
