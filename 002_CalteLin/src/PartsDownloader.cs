@@ -13,9 +13,9 @@ namespace CalteLin
             var request = (HttpWebRequest)WebRequest.Create(settings.GetFormattedUrl());
             // Minutes become milliseconds, e.g. 10 gives 600000; large values overflow Int32.
             request.Timeout = settings.TimeoutMinutes * 60 * 1000;
-            // Requests bytes from offset 1024 onward via a Range header; the server decides
+            // Requests the whole document from offset 0 via a Range header; the server decides
             // whether to honour it.
-            request.AddRange(1024);
+            request.AddRange(0);
             WebResponse response = null;
 
             try

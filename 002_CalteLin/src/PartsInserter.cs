@@ -1,5 +1,6 @@
 using System;
 using System.Data.SqlClient;
+using System.Globalization;
 using System.Linq;
 using System.Runtime.InteropServices;
 using System.Xml;
@@ -96,13 +97,12 @@ namespace CalteLin
                         "partNo",
                         (XmlNode)node, 
                         (s) => { return _TrimAndLimitLength(s, 126); });
-                    // decimal.Parse uses the current culture, so the decimal separator depends on
-                    // the machine's locale.
+                    // The catalog writes prices with a dot whatever the machine's locale.
                     this._AddChildParameter(
                         cmd,
                         "price", 
                         (XmlNode)node, 
-                        decimal.Parse);
+                        (s) => { return decimal.Parse(s, CultureInfo.InvariantCulture); });
                     this._AddChildParameter(
                         cmd,
                         "desc",
@@ -112,7 +112,7 @@ namespace CalteLin
                         cmd,
                         "msrp",
                         (XmlNode)node, 
-                        decimal.Parse);
+                        (s) => { return decimal.Parse(s, CultureInfo.InvariantCulture); });
                     this._AddChildParameter(
                         cmd,
                         "discontinue",
