@@ -26,6 +26,9 @@ Public Class ClassesTests
             Assert.Equal({"ACME", "CAM", "BX", "SUPPLY1", "5100", "1 Year", "Standard"},
                          {part.ManufacturerCode, part.ProductCode, part.UnitOfMeasureCode, part.PrimaryVendorCode, part.PPVAccountCode, part.ManufacturerWarranty, part.CostingMethod})
             Assert.Equal(12.5D, part.PurchaseCost)
+            Scalar("update IN_Part set Customer_Equipment = null where Part_Id = @p0", added.Part_Id)
+            part.Get_Part_By_PartId(added.Part_Id)
+            Assert.Equal("", part.CustomerEquipment)
 
             part.NewPartCode = "T-PART-1B"
             part.Description = "Renamed"
@@ -59,6 +62,19 @@ Public Class ClassesTests
             Dim other As New clSupplier With {.Connection = connection, .Part_Id = part.Part_Id, .Quantity = 1}
             other.SetVendor("SUPPLY1")
             Assert.Equal(0, other.SupplierExists())
+
+            ' A row of quantity 0 is found for any quantity and loaded with its own part number.
+            Dim anyQuantity As New clSupplier With {.Connection = connection, .Part_Id = part.Part_Id, .Quantity = 0, .Vendor_Part_Number = "S-ANY", .Description = "Any quantity", .IsPrimary = "N"}
+            anyQuantity.SetVendor("SUPPLY1")
+            Dim anyId = anyQuantity.Supplier_ADD()
+            Dim found As New clSupplier With {.Connection = connection, .Part_Id = part.Part_Id, .Quantity = 5}
+            found.SetVendor("SUPPLY1")
+            Assert.Equal(anyId, found.SupplierExists())
+            Assert.Equal({anyId, 2}, {found.Part_Supplier_Id, found.Vendor_Id})
+            Assert.Equal("S-ANY", found.Vendor_Part_Number)
+            found.Cost = 9D
+            found.Update()
+            Assert.Equal(9D, CDec(Scalar("select Cost from IN_Part_Supplier where Part_Supplier_Id = @p0", anyId)))
         End Using
     End Sub
 
@@ -85,6 +101,11 @@ Public Class ClassesTests
             again.GetUserdef("T-UDEF-1")
             Assert.Equal({"OUTDOOR", "WIRELESS", "Second"}, {again.Table1Code, again.Table2Code, again.Text1})
             Assert.Equal(7.5D, again.Money1)
+
+            ' A NULL that fails to convert leaves the shared connection free for the next command.
+            Scalar("update IN_Part_Userdef set Text5 = null where Part_Id = @p0", part.Part_Id)
+            Assert.ThrowsAny(Of InvalidCastException)(Sub() again.GetUserdef("T-UDEF-1"))
+            Assert.Equal(udef.Userdef_Id, again.Get_Userdef_rec_Id(part.Part_Id))
         End Using
     End Sub
 

@@ -71,32 +71,35 @@ Public Class clPart_Userdef
         Dim bGot As Boolean
 
         Reader = oCommand.ExecuteReader
-        bGot = Reader.Read
-        ' A NULL in any of these columns makes its conversion throw.
-        If bGot Then
-            Userdef_Id = CInt(Reader("Part_Userdef_Id"))
-            Table1Code = CStr(Reader("Userdef_1_Code"))
-            Table2Code = CStr(Reader("Userdef_2_Code"))
-            Table3Code = CStr(Reader("Userdef_3_Code"))
-            Text1 = CStr(Reader("Text1"))
-            Text2 = CStr(Reader("Text2"))
-            Text3 = CStr(Reader("Text3"))
-            Text4 = CStr(Reader("Text4"))
-            Text5 = CStr(Reader("Text5"))
-            Money1 = CDec(Reader("Money1"))
-            Money2 = CDec(Reader("Money2"))
-            Check1 = CStr(Reader("Check1"))
-            Check2 = CStr(Reader("Check2"))
-            Check3 = CStr(Reader("Check3"))
-            Check4 = CStr(Reader("Check4"))
-            Check5 = CStr(Reader("Check5"))
-            Date1 = CDate(Reader("Date_1"))
-            Date2 = CDate(Reader("Date_2"))
-        End If
+        Try
+            bGot = Reader.Read
+            ' A NULL in any of these columns makes its conversion throw.
+            If bGot Then
+                Userdef_Id = CInt(Reader("Part_Userdef_Id"))
+                Table1Code = CStr(Reader("Userdef_1_Code"))
+                Table2Code = CStr(Reader("Userdef_2_Code"))
+                Table3Code = CStr(Reader("Userdef_3_Code"))
+                Text1 = CStr(Reader("Text1"))
+                Text2 = CStr(Reader("Text2"))
+                Text3 = CStr(Reader("Text3"))
+                Text4 = CStr(Reader("Text4"))
+                Text5 = CStr(Reader("Text5"))
+                Money1 = CDec(Reader("Money1"))
+                Money2 = CDec(Reader("Money2"))
+                Check1 = CStr(Reader("Check1"))
+                Check2 = CStr(Reader("Check2"))
+                Check3 = CStr(Reader("Check3"))
+                Check4 = CStr(Reader("Check4"))
+                Check5 = CStr(Reader("Check5"))
+                Date1 = CDate(Reader("Date_1"))
+                Date2 = CDate(Reader("Date_2"))
+            End If
 
-        ' Set whether or not a row was found; Part_Id is not changed here.
-        Part_Code = uPart_Code
-        Reader.Close()
+            ' Set whether or not a row was found; Part_Id is not changed here.
+            Part_Code = uPart_Code
+        Finally
+            Reader.Close()
+        End Try
         oCommand.Dispose()
     End Sub
 

@@ -79,7 +79,7 @@ Public Class clParts
         select_string &= "IsNull(pv.Vendor_Code,'') as 'Vendor_Code'," & vbCrLf
         select_string &= "IsNull(p.Vendor_Part,'') as 'Vendor_Part'," & vbCrLf
         select_string &= "IsNull(iuom.Unit_of_Measure_Code,'') as 'iuom'," & vbCrLf
-        select_string &= "IsNull(p.Customer_Equipment,'Customer_Equipment') as 'Customer_Equipment'," & vbCrLf
+        select_string &= "IsNull(p.Customer_Equipment,'') as 'Customer_Equipment'," & vbCrLf
         select_string &= "IsNull(p.Service_Price,0) as 'Service_Price'," & vbCrLf
         select_string &= "IsNull(p.Service_Description,'') as 'Service_Description'," & vbCrLf
         select_string &= "IsNull(p.Sales_Price,0) as 'Sales_Price'," & vbCrLf

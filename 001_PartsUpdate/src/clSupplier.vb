@@ -127,7 +127,7 @@ Public Class clSupplier
         Part_Supplier_Id = iRetVal
 
         ' A miss resets the object through Supplier_Init, which also replaces Part_Id and
-        ' Vendor_Id with 1. A hit reloads the fields through GetSupplier.
+        ' Vendor_Id with 1. A hit reloads the fields of that row through GetSupplier.
         If Part_Supplier_Id = 0 Then
             Supplier_Init()
         Else
@@ -233,14 +233,14 @@ Public Class clSupplier
     End Function
 
     ''' <summary>
-    ''' Matches on Vendor_Code and exact Quantity, so Vendor_Code must already be set. A NULL in any
-    ''' read column makes the CStr or CDec conversion throw.
+    ''' Reads the row whose Part_Supplier_Id SupplierExists found. A NULL in any read column makes
+    ''' the CStr or CDec conversion throw.
     ''' </summary>
     Private Sub GetSupplier()
         Dim oSupplierReader As SqlDataReader
         Dim sSQL As String
         sSQL = "select" & vbCrLf
-        sSQL += "p.Vendor_Part," & vbCrLf
+        sSQL += "s.Vendor_Part_Number," & vbCrLf
         sSQL += "s.Cost," & vbCrLf
         sSQL += "s.Is_Primary," & vbCrLf
         sSQL += "s.List_Price," & vbCrLf
@@ -249,31 +249,32 @@ Public Class clSupplier
         sSQL += "from IN_Part_Supplier s" & vbCrLf
         sSQL += "inner join AP_Vendor v on s.Vendor_Id = v.Vendor_Id" & vbCrLf
         sSQL += "inner join IN_Part p on s.Part_Id = p.Part_Id" & vbCrLf
-        sSQL += "Where s.Part_Id = @part_id and v.Vendor_Code = @vendor_code and s.Quantity = @quantity" & vbCrLf
+        sSQL += "Where s.Part_Supplier_Id = @part_supplier_id" & vbCrLf
 
         Dim oCommand As New SqlCommand(sSQL, Connection)
-        oCommand.Parameters.AddWithValue("@part_id", Part_Id)
-        oCommand.Parameters.AddWithValue("@vendor_code", Vendor_Code)
-        oCommand.Parameters.AddWithValue("@quantity", Quantity)
+        oCommand.Parameters.AddWithValue("@part_supplier_id", Part_Supplier_Id)
         oSupplierReader = oCommand.ExecuteReader
-        If oSupplierReader.Read Then
+        Try
+            If oSupplierReader.Read Then
 
-            Vendor_Part_Number = CStr(oSupplierReader("Vendor_Part"))
-            Cost = CDec(oSupplierReader("Cost"))
-            IsPrimary = CStr(oSupplierReader("Is_Primary"))
-            List_Price = CDec(oSupplierReader("List_Price"))
-            Description = CStr(oSupplierReader("Description"))
-            Vendor_Id = CInt(oSupplierReader("Vendor_Id"))
-        Else
-            Part_Supplier_Id = 0
-            Vendor_Part_Number = ""
-            Cost = 0D
-            IsPrimary = "N"
-            List_Price = 0D
-            Description = ""
-            Vendor_Id = 1
-        End If
-        oSupplierReader.Close()
+                Vendor_Part_Number = CStr(oSupplierReader("Vendor_Part_Number"))
+                Cost = CDec(oSupplierReader("Cost"))
+                IsPrimary = CStr(oSupplierReader("Is_Primary"))
+                List_Price = CDec(oSupplierReader("List_Price"))
+                Description = CStr(oSupplierReader("Description"))
+                Vendor_Id = CInt(oSupplierReader("Vendor_Id"))
+            Else
+                Part_Supplier_Id = 0
+                Vendor_Part_Number = ""
+                Cost = 0D
+                IsPrimary = "N"
+                List_Price = 0D
+                Description = ""
+                Vendor_Id = 1
+            End If
+        Finally
+            oSupplierReader.Close()
+        End Try
     End Sub
 
 End Class
