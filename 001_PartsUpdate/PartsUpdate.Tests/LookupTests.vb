@@ -11,6 +11,10 @@ Public Class LookupTests
         Assert.False(VendorExists("NOPE"))
         Assert.True(ItemExists("PARTS"))
         Assert.False(ItemExists("MONITOR"))
+        ' More calls than the connection pool holds, as an import of many parts makes.
+        For i As Integer = 1 To 101
+            Assert.True(ProdExists("CAM") And ItemExists("PARTS"))
+        Next
     End Sub
 
     <Fact>

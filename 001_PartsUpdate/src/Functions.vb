@@ -93,6 +93,8 @@ Module Functions
         Else
             Ret = True
         End If
+        dbconn.Close()
+        dbconn.Dispose()
         Return Ret
     End Function
 
@@ -157,6 +159,8 @@ Module Functions
         Else
             ItemExists = True
         End If
+        dbconn.Close()
+        dbconn.Dispose()
 
     End Function
     ''' <summary>
