@@ -40,11 +40,12 @@ Public Class MapFormTests
 
     <Fact>
     Sub Update_ChangesTheMatchingPartAndLeavesTheOthers()
-        Using form = OpenForm("Part Code,Description", "WIRE-22,Wire 22/4 shielded", "NOPE-1,Not a part")
+        ' Rows that end with a line feed alone.
+        Using form = OpenForm(String.Join(vbLf, "Part Code,Description", "WIRE-22,Wire 22/4 shielded", "NOPE-1,Not a part"))
             form.FieldMapper1.Source = "Part Code"
             form.FieldMapper2.Source = "Description"
             RunUpdate(form)
-            Assert.Equal("2 Parts updated without errors.", form.txtStatus.Text)
+            Assert.Equal("1 Parts updated without errors.", form.txtStatus.Text)
         End Using
         Assert.False(bErrors)
         Assert.Equal("Wire 22/4 shielded", Scalar("select Description from IN_Part where Part_Code = 'WIRE-22'"))
@@ -71,6 +72,23 @@ Public Class MapFormTests
     End Sub
 
     <Fact>
+    Sub Update_UpdatesAnExistingSupplierAndAddsNoneWithoutTheAddOption()
+        Using form = OpenForm("Part Code,Cost,Supplier", "CAM-100,41.25,SUPPLY1", "WIRE-22,0.12,SUPPLY1")
+            form.FieldMapper1.Source = "Part Code"
+            form.FieldMapper16.Source = "Cost"
+            form.FieldMapper17.Source = "Supplier"
+            form.FieldMapper17.DefaultEntry = "SUPPLY1 : Alarm Supply House"
+            form.FieldMapper26.DefaultEntry = "1"
+            RunUpdate(form)
+        End Using
+        Assert.False(bErrors)
+        Assert.Equal(41.25D, CDec(Scalar("select Cost from IN_Part_Supplier s inner join IN_Part p on s.Part_Id = p.Part_Id " &
+                                        "where Part_Code = 'CAM-100' and Vendor_Id = 2")))
+        Assert.Equal(0L, CLng(Scalar("select count(*) from IN_Part_Supplier s inner join IN_Part p on s.Part_Id = p.Part_Id " &
+                                     "where Part_Code = 'WIRE-22' and Vendor_Id = 2")))
+    End Sub
+
+    <Fact>
     Sub AddNew_WritesEveryRowOfTheNewPartAndCreatesMissingLookups()
         Using form = OpenForm("Part Code,Description,Cost,Manufacturer,Product Line,Supplier", "NEW-900,New keypad,20.00,NEWMAKER,NEWLINE,WIRECO")
             form.optAddNew.Checked = True
@@ -87,7 +105,13 @@ Public Class MapFormTests
             form.FieldMapper20.DefaultEntry = "CAM : Cameras"
             form.FieldMapper21.DefaultEntry = "ACME : Acme Devices"
             form.FieldMapper27.DefaultEntry = "5100 : Purchase Price Variance"
-            RunUpdate(form)
+            ' With standard costing the warehouse row takes the imported cost.
+            Scalar("update IN_Setup set Default_Costing_Method_Id = 2")
+            Try
+                RunUpdate(form)
+            Finally
+                Scalar("update IN_Setup set Default_Costing_Method_Id = 1")
+            End Try
         End Using
         Assert.False(bErrors)
         Dim partId = CLng(Scalar("select Part_Id from IN_Part p inner join IN_Manufacturer m on p.Manufacturer_Id = m.Manufacturer_Id " &
@@ -96,6 +120,7 @@ Public Class MapFormTests
         For Each table In {"IN_Part_Unit", "IN_Part_Userdef", "IN_Inventory"}
             Assert.Equal(1L, CLng(Scalar("select count(*) from " & table & " where Part_Id = @p0", partId)))
         Next
+        Assert.Equal(20D, CDec(Scalar("select Standard_Cost from IN_Inventory where Part_Id = @p0", partId)))
         Assert.Equal("Y", Scalar("select Is_Primary from IN_Part_Supplier s inner join AP_Vendor v on s.Vendor_Id = v.Vendor_Id " &
                                  "where Part_Id = @p0 and Vendor_Code = 'WIRECO' and Cost = 20", partId))
     End Sub
@@ -103,21 +128,23 @@ Public Class MapFormTests
     <Fact>
     Sub Layout_SavedAndLoadedIntoAFreshFormRestoresOptionsAndMappings()
         Dim layout = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString() & ".txt")
-        Using form = OpenForm("Part Code,Description,Supplier")
+        Using form = OpenForm("Part Code,Description,Supplier,""Price, USD""")
             form.optManufacturerCode.Checked = True
             form.chkPriceDefault.Checked = False
             form.FieldMapper2.Source = "Description"
             form.FieldMapper17.Source = "Supplier"
+            form.FieldMapper10.Source = "Price, USD"
             form.FieldMapper6.DefaultEntry = "1.6"
+            form.FieldMapper34.DefaultEntry = "Imported, checked"
             Dialogs.Answer(layout, Sub() form.cmdSave.PerformClick())
         End Using
-        Using form = OpenForm("Part Code,Description,Supplier")
+        Using form = OpenForm("Part Code,Description,Supplier,""Price, USD""")
             Dialogs.Answer(layout, Sub() form.cmdLoad.PerformClick())
             Assert.True(form.optManufacturerCode.Checked)
             Assert.False(form.chkPriceDefault.Checked)
-            Assert.Equal({"Description", "Supplier", ""}, {form.FieldMapper2.Source, form.FieldMapper17.Source, form.FieldMapper3.Source})
+            Assert.Equal({"Description", "Supplier", "Price, USD", ""}, {form.FieldMapper2.Source, form.FieldMapper17.Source, form.FieldMapper10.Source, form.FieldMapper3.Source})
             Assert.True(form.FieldMapper17.UpdateIt)
-            Assert.Equal("1.6", form.FieldMapper6.DefaultEntry)
+            Assert.Equal({"1.6", "Imported, checked"}, {form.FieldMapper6.DefaultEntry, form.FieldMapper34.DefaultEntry})
         End Using
     End Sub
 

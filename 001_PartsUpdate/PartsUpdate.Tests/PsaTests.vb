@@ -21,7 +21,7 @@ Public Class PsaTests
     Sub Update_RunsOverExactlyTheFilteredPsaRows()
         OpenCompany().Dispose()
         Dim catalog As New XmlDocument
-        catalog.LoadXml("<catalog><part id='1'><vendor>V1</vendor><partNo>CAM-100</partNo><desc>PSA camera</desc></part>" &
+        catalog.LoadXml("<catalog><part id='1'><vendor>V1</vendor><manPartNo>012345678905</manPartNo><partNo>CAM-100</partNo><desc>PSA camera</desc></part>" &
                         "<part id='2'><vendor>V2</vendor><partNo>DOOR-200</partNo><desc>PSA contact</desc></part></catalog>")
         Assert.True(New PartsInserter().Insert(sConn, "PSA_Import", catalog))
         bPSA = True
@@ -33,10 +33,12 @@ Public Class PsaTests
             form.Show()
             form.FieldMapper1.Source = "PartNo"
             form.FieldMapper2.Source = "Desc"
+            form.FieldMapper49.Source = "ManPartNo"
             Dialogs.Answer("", Sub() form.cmdUpdate.PerformClick())
             Assert.Equal("1 Parts updated without errors.", form.txtStatus.Text)
         End Using
-        Assert.Equal("PSA camera", Scalar("select Description from IN_Part where Part_Code = 'CAM-100'"))
+        Assert.Equal({"PSA camera", "012345678905"}, {Scalar("select Description from IN_Part where Part_Code = 'CAM-100'"),
+                                            Scalar("select UPC from IN_Part where Part_Code = 'CAM-100'")})
         Assert.Equal("Door contact", Scalar("select Description from IN_Part where Part_Code = 'DOOR-200'"))
     End Sub
 End Class

@@ -31,27 +31,35 @@ Public Class WizardTests
         Assert.Contains("User cancelled at Splash  screen.", log)
     End Sub
 
-    Private Shared Function ChooseCompany(ByVal index As Integer) As Panel
-        Using wizard As New WizardForm
-            wizard.Show()
-            Assert.Equal({"Demo Security Company", "Sandbox"}, wizard.lvwDatabases.Items.Cast(Of ListViewItem)().Select(Function(i) i.Text))
-            ' As a click on the list does.
-            wizard.lvwDatabases.Items(index).Focused = True
-            wizard.cmdNext.Enabled = True
-            Dialogs.Answer("", Sub() wizard.cmdNext.PerformClick())
-            Return If(wizard.Panel2Source.Visible, wizard.Panel2Source, wizard.Panel1db)
-        End Using
+    Private Shared Function ChooseCompany(ByVal wizard As WizardForm) As String
+        ' As a click on the list does.
+        wizard.lvwDatabases.Items(0).Focused = True
+        wizard.cmdNext.Enabled = True
+        Dialogs.Answer("", Sub() wizard.cmdNext.PerformClick())
+        Return If(wizard.Panel2Source.Visible, wizard.Panel2Source, wizard.Panel1db).Name
     End Function
 
     <Fact>
     Sub Wizard_ListsTheCompaniesAndRefusesAnIncompatibleVersion()
         OpenCompany().Dispose()
-        Assert.Equal("Panel2Source", ChooseCompany(0).Name)
-        Scalar("update ss_version set Version = '5.7.0.25'")
-        Try
-            Assert.Equal("Panel1db", ChooseCompany(0).Name)
-        Finally
-            Scalar("update ss_version set Version = '6.0.0.5'")
-        End Try
+        Using wizard As New WizardForm
+            wizard.Show()
+            Assert.Equal({"Demo Security Company", "Sandbox"}, wizard.lvwDatabases.Items.Cast(Of ListViewItem)().Select(Function(i) i.Text))
+            Assert.Equal("Panel2Source", ChooseCompany(wizard))
+
+            ' Back at the company step, a database that cannot be opened is refused too.
+            wizard.cmdPrevious.PerformClick()
+            Dim sTag = wizard.lvwDatabases.Items(0).Tag
+            wizard.lvwDatabases.Items(0).Tag = "Data Source=127.0.0.1,1;Initial Catalog=DemoSecurity;User ID=QualelixUser;Password=x;Connect Timeout=1"
+            Assert.Equal("Panel1db", ChooseCompany(wizard))
+            wizard.lvwDatabases.Items(0).Tag = sTag
+
+            Scalar("update ss_version set Version = '5.7.0.25'")
+            Try
+                Assert.Equal("Panel1db", ChooseCompany(wizard))
+            Finally
+                Scalar("update ss_version set Version = '6.0.0.5'")
+            End Try
+        End Using
     End Sub
 End Class

@@ -248,18 +248,18 @@ Public Class FieldMapper
                 ' ExecuteReader needs mstrConnection to be open already. InitDefault never opens
                 ' it, unlike FillDefault.
                 Dim Cmd As New SqlCommand(defString, mstrConnection)
-                Dim dr As SqlDataReader = Cmd.ExecuteReader
-                Do While dr.Read
-                    ' The first column is the code and the second the description. The description
-                    ' is left off when it is blank or equals the code, which leaves nothing for
-                    ' PrepDefault to split.
-                    If dr(0) = dr(1) Or dr(1) = "" Then
-                        cboDefault.cboDefault.Items.Add(dr(0))
-                    Else
-                        cboDefault.cboDefault.Items.Add(dr(0) & " : " & dr(1))
-                    End If
-                Loop
-                dr.Close()
+                Using dr As SqlDataReader = Cmd.ExecuteReader
+                    Do While dr.Read
+                        ' The first column is the code and the second the description. The
+                        ' description is left off when it is blank or equals the code, which leaves
+                        ' nothing for PrepDefault to split.
+                        If dr(0) = dr(1) Or dr(1) = "" Then
+                            cboDefault.cboDefault.Items.Add(dr(0))
+                        Else
+                            cboDefault.cboDefault.Items.Add(dr(0) & " : " & dr(1))
+                        End If
+                    Loop
+                End Using
                 Cmd.Dispose()
 
             Case 4
@@ -274,15 +274,15 @@ Order by ac.Account_Code
                 cboDefault.cboDefault.Items.Clear()
 
                 Dim Cmd As New SqlCommand(defString, mstrConnection)
-                Dim dr As SqlDataReader = Cmd.ExecuteReader
-                Do While dr.Read
-                    If dr(0) = dr(1) Or dr(1) = "" Then
-                        cboDefault.cboDefault.Items.Add(dr(0))
-                    Else
-                        cboDefault.cboDefault.Items.Add(dr(0) & " : " & dr(1))
-                    End If
-                Loop
-                dr.Close()
+                Using dr As SqlDataReader = Cmd.ExecuteReader
+                    Do While dr.Read
+                        If dr(0) = dr(1) Or dr(1) = "" Then
+                            cboDefault.cboDefault.Items.Add(dr(0))
+                        Else
+                            cboDefault.cboDefault.Items.Add(dr(0) & " : " & dr(1))
+                        End If
+                    Loop
+                End Using
                 Cmd.Dispose()
 
             Case 5
@@ -297,15 +297,15 @@ Order by ac.Account_Code
                 cboDefault.cboDefault.Items.Clear()
 
                 Dim Cmd As New SqlCommand(defString, mstrConnection)
-                Dim dr As SqlDataReader = Cmd.ExecuteReader
-                Do While dr.Read
-                    If dr(0) = dr(1) Or dr(1) = "" Then
-                        cboDefault.cboDefault.Items.Add(dr(0))
-                    Else
-                        cboDefault.cboDefault.Items.Add(dr(0) & " : " & dr(1))
-                    End If
-                Loop
-                dr.Close()
+                Using dr As SqlDataReader = Cmd.ExecuteReader
+                    Do While dr.Read
+                        If dr(0) = dr(1) Or dr(1) = "" Then
+                            cboDefault.cboDefault.Items.Add(dr(0))
+                        Else
+                            cboDefault.cboDefault.Items.Add(dr(0) & " : " & dr(1))
+                        End If
+                    Loop
+                End Using
                 Cmd.Dispose()
 
             Case 6
@@ -320,17 +320,17 @@ Order by ac.Account_Code
                 cboDefault.cboDefault.Items.Clear()
 
                 Dim Cmd As New SqlCommand(defString, mstrConnection)
-                Dim dr As SqlDataReader = Cmd.ExecuteReader
-                ' Listed ahead of the query rows, so PrepDefault turns it into "N/A".
-                cboDefault.cboDefault.Items.Add("N/A : None Selected")
-                Do While dr.Read
-                    If dr(0) = dr(1) Or dr(1) = "" Then
-                        cboDefault.cboDefault.Items.Add(dr(0))
-                    Else
-                        cboDefault.cboDefault.Items.Add(dr(0) & " : " & dr(1))
-                    End If
-                Loop
-                dr.Close()
+                Using dr As SqlDataReader = Cmd.ExecuteReader
+                    ' Listed ahead of the query rows, so PrepDefault turns it into "N/A".
+                    cboDefault.cboDefault.Items.Add("N/A : None Selected")
+                    Do While dr.Read
+                        If dr(0) = dr(1) Or dr(1) = "" Then
+                            cboDefault.cboDefault.Items.Add(dr(0))
+                        Else
+                            cboDefault.cboDefault.Items.Add(dr(0) & " : " & dr(1))
+                        End If
+                    Loop
+                End Using
                 Cmd.Dispose()
 
 

@@ -190,41 +190,43 @@ Module Module1
     Public bConnected As Boolean
 
     Public Function HasBarcoding() As Boolean
-        Dim connection As New SqlConnection()
-        connection.ConnectionString = sConn
-        connection.Open()
-        Dim sql As String = "SELECT In_Process FROM SS_Setup_Modules WHERE Setup_Id = 1"
-        Dim command As New SqlCommand(sql, connection)
-        ' Expects a row with a non-null In_Process. True when the text holds a "B" anywhere in
-        ' either case, so "ab" counts.
-        Dim obj As Object = command.ExecuteScalar()
-        Dim s As String = CStr(obj)
-        Dim n = s.ToUpper.IndexOf("B")
-        If n = -1 Then
-            HasBarcoding = False
-        Else
-            HasBarcoding = True
-        End If
+        Using connection As New SqlConnection()
+            connection.ConnectionString = sConn
+            connection.Open()
+            Dim sql As String = "SELECT In_Process FROM SS_Setup_Modules WHERE Setup_Id = 1"
+            Dim command As New SqlCommand(sql, connection)
+            ' Expects a row with a non-null In_Process. True when the text holds a "B" anywhere in
+            ' either case, so "ab" counts.
+            Dim obj As Object = command.ExecuteScalar()
+            Dim s As String = CStr(obj)
+            Dim n = s.ToUpper.IndexOf("B")
+            If n = -1 Then
+                HasBarcoding = False
+            Else
+                HasBarcoding = True
+            End If
 
-        connection.Close()
+            connection.Close()
+        End Using
 
     End Function
 
     Public Function UsingStandardCosting() As Boolean
-        Dim connection As New SqlConnection()
-        connection.ConnectionString = sConn
-        connection.Open()
-        Dim sql As String = "select Default_Costing_Method_Id from IN_Setup"
-        Dim command As New SqlCommand(sql, connection)
-        ' True only when the first row's Default_Costing_Method_Id is 2.
-        Dim i As Integer = CInt(command.ExecuteScalar)
-        If i = 2 Then
-            UsingStandardCosting = True
-        Else
-            UsingStandardCosting = False
-        End If
+        Using connection As New SqlConnection()
+            connection.ConnectionString = sConn
+            connection.Open()
+            Dim sql As String = "select Default_Costing_Method_Id from IN_Setup"
+            Dim command As New SqlCommand(sql, connection)
+            ' True only when the first row's Default_Costing_Method_Id is 2.
+            Dim i As Integer = CInt(command.ExecuteScalar)
+            If i = 2 Then
+                UsingStandardCosting = True
+            Else
+                UsingStandardCosting = False
+            End If
 
-        connection.Close()
+            connection.Close()
+        End Using
 
     End Function
     ' ----------------------------------------------------------------------From PSA code: GetRegSetting
@@ -240,7 +242,8 @@ Module Module1
 
         ' Reads only under HKEY_LOCAL_MACHINE. Only SubKey and Name are used.
         R = Registry.LocalMachine.OpenSubKey(SubKey)
-        ' A missing value name gives "".
+        ' A missing subkey or value name gives "".
+        If R Is Nothing Then Return ""
         s = R.GetValue(Name, "")
         GetRegSetting = s
         R.Close()

@@ -95,6 +95,12 @@ Public Class WizardForm
                 wizStep = 1
                 panelShow()
             Case 3
+                ' A workbook opened in step 3 is closed with its Excel before the source is chosen
+                ' again.
+                If oExcel IsNot Nothing Then
+                    oExcel.Quit()
+                    oExcel = Nothing
+                End If
                 wizStep = 2
                 panelShow()
         End Select
@@ -107,15 +113,15 @@ Public Class WizardForm
         Try
             cmdNext.Enabled = False
             ' The Tag holds the connection string built in AddCompany. If no item has focus, this
-            ' throws, and the Catch only logs it.
+            ' throws, and the Catch logs it and refuses the choice.
             sConn = lvwDatabases.FocusedItem.Tag
             cnn.ConnectionString = sConn
             cnn.Open()
             company = lvwDatabases.FocusedItem.Text
             LAS("WriteLine", "Selected Company: " & lvwDatabases.FocusedItem.Text)
             LAS("WriteLine", "Connection: " & sConn.Replace("YOUR_DB_PASSWORD", "******"))
-            ' bOK is set before the version check and is cleared only when the version is
-            ' rejected.
+            ' bOK is set before the version check and is cleared when the version is rejected or
+            ' the check fails.
             bOK = True
             command.Connection = cnn
             command.CommandText = "Select Version from ss_version"
@@ -133,6 +139,7 @@ Public Class WizardForm
         Catch
             LAS("WriteLine", "Choose Database - " & Err.Number & " " & Err.Description)
             LAS("WriteLine", Replace(sConn, "YOUR_DB_PASSWORD", "******"))
+            bOK = False
         Finally
             command.Dispose()
             If Not IsNothing(dr) Then
@@ -239,6 +246,7 @@ Done:
                     AddCompany(Name, computerName, DataSource)
                 End While
             End Using
+            connection.Close()
         Catch
             ' Any failure while listing companies shows the error and then ends the application.
             LAS("WriteLine", "List Databases " & Err.Number & " " & Err.Description)
@@ -309,7 +317,7 @@ Done:
         Try
             test = "Opening Excel File"
             ' Excel is late-bound, so it must be installed. The workbook stays open until MakeCSV
-            ' closes it.
+            ' closes it, or Previous or Cancel quits Excel.
             oExcel = CreateObject("Excel.Application")
             oBook = oExcel.Workbooks.Open(sFile)
             LAS("WriteLine", "Version " & oExcel.Version)
@@ -379,6 +387,10 @@ Done:
     ''' </summary>
     Private Sub cmdCancel_Click(sender As Object, e As EventArgs) Handles cmdCancel.Click
         LAS("WriteLine", "User pressed Cancel in Wizard")
+        If oExcel IsNot Nothing Then
+            oExcel.Quit()
+            oExcel = Nothing
+        End If
         ErrorLog.Flush()
         ErrorLog.Close()
         ErrorLog.Dispose()

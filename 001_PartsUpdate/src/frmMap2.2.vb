@@ -56,27 +56,28 @@ Partial Public Class frmMap2
         oConn.ConnectionString = sConn
         oConn.Open()
 
-        Using oComm As New SqlClient.SqlCommand(sPSAquery, oConn)
-            rPSA = oComm.ExecuteReader
-            ReDim SourceFields(rPSA.FieldCount - 1)
-            ReDim asData(rPSA.FieldCount - 1)
+        Try
+            Using oComm As New SqlClient.SqlCommand(sPSAquery, oConn)
+                rPSA = oComm.ExecuteReader
+                ReDim SourceFields(rPSA.FieldCount - 1)
+                ReDim asData(rPSA.FieldCount - 1)
 
-            ' Read moves to the first row, but only GetName is used, so the column list comes out
-            ' the same even when the query returns no rows.
-            rPSA.Read()
-            LAS("WriteLine", "Loading PSA columns:")
-            For iColumn = 0 To rPSA.FieldCount - 1 Step 1
-                sTemp = Trim(rPSA.GetName(iColumn))
-                ' SourceFields and asData were sized above to one slot per column.
-                SourceFields(iColumn) = sTemp
-                LAS("WriteLine", vbTab + sTemp)
-            Next
-            rPSA.Close()
-        End Using
-
-
-        oConn.Close()
-        oConn.Dispose()
+                ' Read moves to the first row, but only GetName is used, so the column list comes
+                ' out the same even when the query returns no rows.
+                rPSA.Read()
+                LAS("WriteLine", "Loading PSA columns:")
+                For iColumn = 0 To rPSA.FieldCount - 1 Step 1
+                    sTemp = Trim(rPSA.GetName(iColumn))
+                    ' SourceFields and asData were sized above to one slot per column.
+                    SourceFields(iColumn) = sTemp
+                    LAS("WriteLine", vbTab + sTemp)
+                Next
+                rPSA.Close()
+            End Using
+        Finally
+            oConn.Close()
+            oConn.Dispose()
+        End Try
 
     End Sub
     ''' <summary>
@@ -91,16 +92,16 @@ Partial Public Class frmMap2
         LAS("WriteLine", "Loading Excel columns:")
         lstFields.Items.Clear()
 
-        ' Keeps only printable ASCII codes 32 to 126 and stops at a carriage return (Keys.Enter is
-        ' 13) or at end of stream. Tabs, line feeds and accented letters are dropped, so a header
-        ' of "Prix, Désignation" becomes "Prix, Dsignation".
+        ' Keeps only printable ASCII codes 32 to 126 and stops at the end of the line (CRLF, LF or
+        ' a lone CR, Keys.Enter being 13) or at end of stream. Tabs and accented letters are
+        ' dropped, so a header of "Prix, Désignation" becomes "Prix, Dsignation".
         Do
             iTemp = csvFile.Read
             If iTemp >= 32 And iTemp <= 126 Then
                 sLine = sLine & ChrW(iTemp)
             End If
 
-        Loop Until iTemp = Keys.Enter Or csvFile.EndOfStream
+        Loop Until iTemp = Keys.LineFeed Or (iTemp = Keys.Enter And csvFile.Peek <> Keys.LineFeed) Or csvFile.EndOfStream
 
         j = CSV.CountColumns(sLine)
 

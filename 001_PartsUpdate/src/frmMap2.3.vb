@@ -75,10 +75,9 @@ Partial Public Class frmMap2
                         'If field is empty or null then len is zero
                         asData(nId) = ""
                     Else
-                        If IsNumeric(rPSA.Item(nId)) = True Then
+                        If IsNumeric(rPSA.Item(nId)) = True And Not TypeOf rPSA.Item(nId) Is String Then
                             ' Str puts a leading space before non-negative numbers, so 42 becomes
-                            ' " 42". Text that merely looks numeric is converted too, so "007"
-                            ' becomes " 7".
+                            ' " 42". Text that merely looks numeric, such as "007", stays as it is.
                             asData(nId) = Str(rPSA.Item(nId))
                         Else
                             asData(nId) = rPSA.Item(nId)
@@ -95,11 +94,10 @@ Partial Public Class frmMap2
                 sCSV = ""
                 Do
                     nNextChar = csvFile.Read()
-                    ' Only printable ASCII (32 to 126) is kept. Tabs, non-ASCII characters and the
-                    ' line feed are dropped. With CRLF endings, the LF left over from one row is
-                    ' read and discarded at the start of the next.
+                    ' Only printable ASCII (32 to 126) is kept. Tabs and non-ASCII characters are
+                    ' dropped. A row ends at CRLF, LF or a lone CR.
                     If nNextChar >= 32 And nNextChar <= 126 Then sCSV &= ChrW(nNextChar)
-                Loop Until nNextChar = 13 Or csvFile.EndOfStream
+                Loop Until nNextChar = 10 Or (nNextChar = 13 And csvFile.Peek <> 10) Or csvFile.EndOfStream
                 bEOF = csvFile.EndOfStream
                 ' A blank row before the end of the file is still passed to the parser. Only a
                 ' blank last row ends the loop.
@@ -209,9 +207,6 @@ Partial Public Class frmMap2
                     LAS("writeline", sCurrentLocation)
                 End If
                 txtStatus.Text = "Part" & Str(nPartCount) & "    Part: " & sPartCode
-                ' The counter starts at 1 and rises once for each row whose part code was
-                ' resolved. Skipped rows are counted as well as filed ones.
-                nPartCount = nPartCount + 1
                 sCurrentLocation = "Checking to see if part exists" 'Override program location variable
                 If bVerbose Then
                     LAS("writeline", sCurrentLocation)
@@ -274,15 +269,6 @@ Partial Public Class frmMap2
                 If bExists = True Then
                     'Update an existing part
                     Call FileOnePart(bExists, sPartCode, nPartCount)
-
-                    'If an error occured in the filing proces then
-                    'handle the situation here according to user preferences.
-
-                    If bErrors = True And chkErrors.Checked = True Then
-                        ' This halt check runs only after updating an existing part. bErrors is
-                        ' not reset per row, so an earlier failure also stops the loop here.
-                        Exit Do
-                    End If
                 Else
                     'The part does not exist and bNewParts = false
                     'So skip this part
@@ -293,6 +279,17 @@ Partial Public Class frmMap2
                         Call FileOnePart(bExists, sPartCode, nPartCount)
                     End If
                 End If
+
+                'If an error occured in the filing proces then
+                'handle the situation here according to user preferences.
+
+                If bErrors = True And chkErrors.Checked = True Then
+                    ' The halt check follows an added part as well as an updated one.
+                    Exit Do
+                End If
+                ' The counter starts at 1 and rises once for each part that was updated or added.
+                ' Skipped rows are not counted.
+                If bExists Or optAddNew.Checked Then nPartCount = nPartCount + 1
             Else
                 LAS("WriteLine", "")
                 If optSOCode.Checked = True Then
@@ -307,7 +304,7 @@ Partial Public Class frmMap2
 NextPart:
         Loop
 
-        ' The counter started at 1, so three resolved rows leave it at 4, and 3 is reported.
+        ' The counter started at 1, so three filed rows leave it at 4, and 3 is reported.
         nPartCount = nPartCount - 1
         'Change the counter back to the correct number of parts
 
@@ -340,8 +337,9 @@ ErrorHandler:
         bErrors = True
         ' Unchecked means log the error and go on; checked means stop at the first error.
         If chkErrors.Checked = False Then
-            ' Execution resumes at the bottom of the loop, so the failing row is not retried. The
-            ' loop test then uses whatever bEOF the last read left.
+            ' Execution resumes at the bottom of the loop, so the failing row is not retried. A
+            ' failure while a PSA row is copied moves the reader past that row first.
+            If sCurrentLocation = "Starting PSA data read" Then bEOF = Not rPSA.Read()
             Resume NextPart
         End If
         LAS("WriteLine", "Operation halted due to an error. " & Now)

@@ -499,7 +499,7 @@ Partial Public Class frmMap2
             oWhse.Part_Id = lPartID
             oWhse.Warehouse_Code = sDefWhse
             If sCostingMethod = "Standard" Then
-                oWhse.StandardCost = oSupp.Cost
+                oWhse.StandardCost = oPart.PurchaseCost
             Else
                 oWhse.StandardCost = 0
             End If
@@ -542,14 +542,13 @@ Partial Public Class frmMap2
             If qty <= 0 Then qty = 1
             oSupp.Quantity = CInt(qty)
 
-            ' Only a count of exactly 1 counts as an existing supplier. Zero or several matches
-            ' are both treated as new.
+            ' SupplierExists returns the id of the matching supplier row, or 0 when there is none.
             iSuppCnt = oSupp.SupplierExists()
-            If iSuppCnt = 1 Then newsupp = False Else newsupp = True
+            If iSuppCnt = 0 Then newsupp = True Else newsupp = False
 
-            ' Supplier fields are copied only for a new supplier or when adding new suppliers is
-            ' selected.
-            If newsupp Or optAddNewSuppliers.Checked Then
+            ' Supplier fields are copied for an existing supplier, or for a new one when adding new
+            ' suppliers is selected.
+            If Not newsupp Or optAddNewSuppliers.Checked Then
 
                 oSupp.Part_Id = lPartID
                 oSupp.SetVendor(sCode)
@@ -558,7 +557,7 @@ Partial Public Class frmMap2
                 If FieldMapper18.UpdateIt Then oSupp.Vendor_Part_Number = GetNewData(FieldMapper18, 126)
                 If FieldMapper16.UpdateIt Then oSupp.Cost = CurVal(GetNewData(FieldMapper16, 25), sPartCode, "Supplier cost")
                 If FieldMapper25.UpdateIt Then oSupp.List_Price = CurVal(GetNewData(FieldMapper25, 25), sPartCode, "Supplier list price")
-                If FieldMapper26.UpdateIt Then oSupp.Quantity = CurVal(GetNewData(FieldMapper26, 25), sPartCode, "Purchase quantity")
+                If FieldMapper26.UpdateIt Then oSupp.Quantity = CInt(qty)
                 If FieldMapper19.UpdateIt Then oSupp.Description = GetNewData(FieldMapper19, 50)
 
                 ' A supplier becomes primary for a newly added part, when Make Primary is checked,
@@ -573,10 +572,9 @@ Partial Public Class frmMap2
                 LAS("writeline", "Part Supplier Id, Part Id, Vendor Code, Vendor Id,  Quantity: " & vbCrLf & vbTab & oSupp.Part_Id.ToString & vbTab & oSupp.Vendor_Code & vbTab & oSupp.Vendor_Id.ToString & vbTab & oSupp.Quantity.ToString)
             End If
 
-            ' With the add-new-suppliers option and at most one match, a supplier row is always
-            ' added, even when one already exists. Otherwise zero or several matches are updated.
-            ' Exactly one match without the option writes nothing.
-            If optAddNewSuppliers.Checked And (iSuppCnt <= 1) Then
+            ' A new supplier is added only with the add-new-suppliers option. An existing one is
+            ' updated.
+            If optAddNewSuppliers.Checked And newsupp Then
                 ' Existing primary flags are cleared before a primary supplier is saved.
                 If oSupp.IsPrimary = "Y" Then oSupp.ClearPrimarySupplier()
                 lrow = oSupp.Supplier_ADD()
@@ -587,7 +585,7 @@ Partial Public Class frmMap2
                     LAS("WriteLine", "New supplier added")
                 End If
             Else
-                If iSuppCnt <> 1 Then
+                If Not newsupp Then
                     If oSupp.IsPrimary = "Y" Then oSupp.ClearPrimarySupplier()
                     oSupp.Update()
                     If bVerbose Then LAS("writeline", "Existing Supplier updated")

@@ -30,6 +30,7 @@ Partial Public Class frmMap2
         Catch
             MsgBox(sTask & " " & Err.Number & " " & Err.Description, vbCritical)
             LAS("WriteLine", sTask & " " & Err.Number & " " & Err.Description)
+            Exit Sub
         End Try
 
         ' CreateText overwrites any existing file of the same name.
@@ -132,92 +133,96 @@ Partial Public Class frmMap2
         Catch
             MsgBox(sTask & " " & Err.Number & " " & Err.Description, vbCritical)
             LAS("WriteLine", sTask & " " & Err.Number & " " & Err.Description)
+            Exit Sub
         End Try
 
         LayoutFile = System.IO.File.OpenText(sFileName)
-        ' bLoading stays True for the whole read loop and goes back to False only after the file
-        ' is closed.
+        ' bLoading stays True for the whole read loop and goes back to False once the file is
+        ' closed, also when a line fails to load.
         bLoading = True
-        While Not LayoutFile.EndOfStream 'get each one as a line, until we run out of lines
-            line = LayoutFile.ReadLine
-            ' Only the first "=" splits the line. On mapper lines that "=" follows "UpdateIt",
-            ' which is why the test below finds those lines.
-            ix = line.IndexOf("=")
-            ' Lines with no "=" are skipped, such as blank lines.
-            If ix = -1 Then Continue While
-            sLeft = line.Substring(0, ix).Trim
-            sRight = line.Substring(ix + 1).Trim
-            ' Option keys never contain "UpdateIt", so this test alone separates mapper lines from
-            ' option lines.
-            If sLeft.Contains("UpdateIt") Then
-                ' The line is split on commas. Save_Layout writes three pieces: "Label->
-                ' UpdateIt=v", " Source=v" and "DefaultEntry=v". Only those three are read, so a
-                ' comma inside a Source or DefaultEntry value cuts the value short.
-                sSplit = line.Split(","c)
-                ix = sSplit(0).IndexOf("->")
-                ' The label before "->" plus ":" becomes the prefix for all three keys taken from
-                ' this line.
-                sPrefix = sSplit(0).Substring(0, ix) & ":"
-                sSplit(0) = sSplit(0).Substring(ix + 2)
-                ix = sSplit(0).IndexOf("=")
-                ' The key keeps the space that followed "->" in the file. "Supplier->
-                ' UpdateIt=True" gives the key "Supplier: UpdateIt" and the value "True".
-                sLeft = sPrefix & sSplit(0).Substring(0, ix)
-                sRight = sSplit(0).Substring(ix + 1).Trim
-                SetUpdateit(sLeft, sRight)
+        Try
+            While Not LayoutFile.EndOfStream 'get each one as a line, until we run out of lines
+                line = LayoutFile.ReadLine
+                ' Only the first "=" splits the line. On mapper lines that "=" follows "UpdateIt",
+                ' which is why the test below finds those lines.
+                ix = line.IndexOf("=")
+                ' Lines with no "=" are skipped, such as blank lines.
+                If ix = -1 Then Continue While
+                sLeft = line.Substring(0, ix).Trim
+                sRight = line.Substring(ix + 1).Trim
+                ' Option keys never contain "UpdateIt", so this test alone separates mapper lines from
+                ' option lines.
+                If sLeft.Contains("UpdateIt") Then
+                    ' The line is split at the commas that Save_Layout writes before " Source="
+                    ' and "DefaultEntry=", into "Label-> UpdateIt=v", " Source=v" and
+                    ' "DefaultEntry=v". A comma inside a Source or DefaultEntry value stays in it.
+                    sSplit = System.Text.RegularExpressions.Regex.Split(line, ",(?= Source=|DefaultEntry=)")
+                    ix = sSplit(0).IndexOf("->")
+                    ' The label before "->" plus ":" becomes the prefix for all three keys taken from
+                    ' this line.
+                    sPrefix = sSplit(0).Substring(0, ix) & ":"
+                    sSplit(0) = sSplit(0).Substring(ix + 2)
+                    ix = sSplit(0).IndexOf("=")
+                    ' The key keeps the space that followed "->" in the file. "Supplier->
+                    ' UpdateIt=True" gives the key "Supplier: UpdateIt" and the value "True".
+                    sLeft = sPrefix & sSplit(0).Substring(0, ix)
+                    sRight = sSplit(0).Substring(ix + 1).Trim
+                    SetUpdateit(sLeft, sRight)
 
-                ix = sSplit(1).IndexOf("=")
-                ' The piece after the first comma keeps its leading space, so it becomes
-                ' "Supplier: Source" with no extra space added.
-                sLeft = sPrefix & sSplit(1).Substring(0, ix)
-                sRight = sSplit(1).Substring(ix + 1).Trim
-                SetSource(sLeft, sRight)
+                    ix = sSplit(1).IndexOf("=")
+                    ' The piece after the first comma keeps its leading space, so it becomes
+                    ' "Supplier: Source" with no extra space added.
+                    sLeft = sPrefix & sSplit(1).Substring(0, ix)
+                    sRight = sSplit(1).Substring(ix + 1).Trim
+                    SetSource(sLeft, sRight)
 
-                ix = sSplit(2).IndexOf("=")
-                ' Save_Layout writes no space after the comma before DefaultEntry, so one is added
-                ' here. That keeps the key shaped like the other two, e.g. "Supplier:
-                ' DefaultEntry".
-                sLeft = sPrefix & " " & sSplit(2).Substring(0, ix)
-                ' Trim strips any trailing spaces that were saved with the default entry.
-                sRight = sSplit(2).Substring(ix + 1).Trim
-                ' After trimming, a value ending in ":" gets two spaces put back after every colon
-                ' in it, not only the last. For example, "X1:" becomes "X1:  ".
-                If sRight.EndsWith(":") Then
-                    sRight = sRight.Replace(":", ":  ")
+                    ix = sSplit(2).IndexOf("=")
+                    ' Save_Layout writes no space after the comma before DefaultEntry, so one is added
+                    ' here. That keeps the key shaped like the other two, e.g. "Supplier:
+                    ' DefaultEntry".
+                    sLeft = sPrefix & " " & sSplit(2).Substring(0, ix)
+                    ' Trim strips any trailing spaces that were saved with the default entry.
+                    sRight = sSplit(2).Substring(ix + 1).Trim
+                    ' After trimming, a value ending in ":" gets two spaces put back after every colon
+                    ' in it, not only the last. For example, "X1:" becomes "X1:  ".
+                    If sRight.EndsWith(":") Then
+                        sRight = sRight.Replace(":", ":  ")
+                    End If
+                    SetDefault(sLeft, sRight)
+                Else
+                    ' CBool reads the "True"/"False" text that Boolean.ToString wrote. Other
+                    ' non-numeric text throws an InvalidCastException.
+                    If sLeft.Contains("Find By SedonaOffice Part Code") Then
+                        If bVerbose Then LAS("writeline", "Setting: " & sLeft & " = " & sRight)
+                        optSOCode.Checked = CBool(sRight)
+                    ElseIf sLeft.Contains("Find By Supplier Part Code") Then
+                        If bVerbose Then LAS("writeline", "Setting: " & sLeft & " = " & sRight)
+                        optSupplierCode.Checked = CBool(sRight)
+                    ElseIf sLeft.Contains("Find By Manufacturer Part Code") Then
+                        If bVerbose Then LAS("writeline", "Setting: " & sLeft & " = " & sRight)
+                        optManufacturerCode.Checked = CBool(sRight)
+                    ElseIf sLeft.Contains("Add New Suppliers as Needed") Then
+                        If bVerbose Then LAS("writeline", "Setting: " & sLeft & " = " & sRight)
+                        optAddNewSuppliers.Checked = CBool(sRight)
+                        ' Only optAddNewSuppliers is saved, so its partner optUpdateSuppliers is set
+                        ' to the opposite value from the same line.
+                        optUpdateSuppliers.Checked = Not CBool(sRight)
+                    ElseIf sLeft.Contains("Make Mapped Supplier the Primary") Then
+                        If bVerbose Then LAS("writeline", "Setting: " & sLeft & " = " & sRight)
+                        chkMakePrimary.Checked = CBool(sRight)
+                    ElseIf sLeft.Contains("Add New Parts as Needed") Then
+                        If bVerbose Then LAS("writeline", "Setting: " & sLeft & " = " & sRight)
+                        optAddNew.Checked = CBool(sRight)
+                    ElseIf sLeft.Contains("Use Default Multiplier") Then
+                        If bVerbose Then LAS("writeline", "Setting: " & sLeft & " = " & sRight)
+                        chkPriceDefault.Checked = CBool(sRight)
+                    End If
                 End If
-                SetDefault(sLeft, sRight)
-            Else
-                ' CBool reads the "True"/"False" text that Boolean.ToString wrote. Other
-                ' non-numeric text throws an InvalidCastException.
-                If sLeft.Contains("Find By SedonaOffice Part Code") Then
-                    If bVerbose Then LAS("writeline", "Setting: " & sLeft & " = " & sRight)
-                    optSOCode.Checked = CBool(sRight)
-                ElseIf sLeft.Contains("Find By Supplier Part Code") Then
-                    If bVerbose Then LAS("writeline", "Setting: " & sLeft & " = " & sRight)
-                    optSupplierCode.Checked = CBool(sRight)
-                ElseIf sLeft.Contains("Find By Manufacturer Part Code") Then
-                    If bVerbose Then LAS("writeline", "Setting: " & sLeft & " = " & sRight)
-                    optManufacturerCode.Checked = CBool(sRight)
-                ElseIf sLeft.Contains("Add New Suppliers as Needed") Then
-                    If bVerbose Then LAS("writeline", "Setting: " & sLeft & " = " & sRight)
-                    optAddNewSuppliers.Checked = CBool(sRight)
-                    ' Only optAddNewSuppliers is saved, so its partner optUpdateSuppliers is set
-                    ' to the opposite value from the same line.
-                    optUpdateSuppliers.Checked = Not CBool(sRight)
-                ElseIf sLeft.Contains("Make Mapped Supplier the Primary") Then
-                    If bVerbose Then LAS("writeline", "Setting: " & sLeft & " = " & sRight)
-                    chkMakePrimary.Checked = CBool(sRight)
-                ElseIf sLeft.Contains("Add New Parts as Needed") Then
-                    If bVerbose Then LAS("writeline", "Setting: " & sLeft & " = " & sRight)
-                    optAddNew.Checked = CBool(sRight)
-                ElseIf sLeft.Contains("Use Default Multiplier") Then
-                    If bVerbose Then LAS("writeline", "Setting: " & sLeft & " = " & sRight)
-                    chkPriceDefault.Checked = CBool(sRight)
-                End If
-            End If
-        End While
-        LayoutFile.Close()
-        bLoading = False
+            End While
+        Finally
+            LayoutFile.Close()
+            bLoading = False
+        End Try
         ' Runs once, after every value has been set and bLoading is False again.
         ScanRequired()
     End Sub

@@ -156,13 +156,14 @@ Partial Public Class frmMap2
         Catch
             MsgBox(sTask & " " & CStr(Err.Number) & " " & Err.Description, vbCritical)
             LAS("WriteLine", sTask & " " & CStr(Err.Number) & " " & Err.Description)
+            Exit Sub
         End Try
 
         ' CreateText replaces any existing file of that name. WriteLine adds one line ending after
         ' the full log text.
-        Dim writer As IO.StreamWriter = IO.File.CreateText(sFile)
-        writer.WriteLine(txtLog.Text)
-        writer.Close()
+        Using writer As IO.StreamWriter = IO.File.CreateText(sFile)
+            writer.WriteLine(txtLog.Text)
+        End Using
 
     End Sub
 
