@@ -248,7 +248,6 @@ Public Class clSupplier
         sSQL += "v.Vendor_Id" & vbCrLf
         sSQL += "from IN_Part_Supplier s" & vbCrLf
         sSQL += "inner join AP_Vendor v on s.Vendor_Id = v.Vendor_Id" & vbCrLf
-        sSQL += "inner join IN_Part p on s.Part_Id = p.Part_Id" & vbCrLf
         sSQL += "Where s.Part_Supplier_Id = @part_supplier_id" & vbCrLf
 
         Dim oCommand As New SqlCommand(sSQL, Connection)
