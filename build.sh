@@ -10,10 +10,10 @@ command -v Xvfb >/dev/null || need="$need xvfb"
 if [ -n "$need" ]; then
   apt-get update -qq && DEBIAN_FRONTEND=noninteractive apt-get install -y -qq $need >/dev/null
 fi
-for p in 001_PartsUpdate/PartsUpdate.Tests 002_CalteLin/CalteLin.Tests stubs/SqlServerStandIn stubs/ExcelStandIn stubs/PartUpdaterBarcode; do
+for p in PartsUpdate/PartsUpdate.Tests CalteLin/CalteLin.Tests stubs/SqlServerStandIn stubs/ExcelStandIn stubs/PartUpdaterBarcode; do
   dotnet build -nologo -v q "$p"
 done
-for out in 001_PartsUpdate/src/bin/Debug/net48 001_PartsUpdate/PartsUpdate.Tests/bin/Debug/net48; do
+for out in PartsUpdate/src/bin/Debug/net48 PartsUpdate/PartsUpdate.Tests/bin/Debug/net48; do
   cp stubs/ExcelStandIn/bin/Debug/net48/*.dll stubs/PartUpdaterBarcode/bin/Debug/net48/PartUpdaterBarcode.exe "$out/"
   chmod +x "$out/PartUpdaterBarcode.exe"
 done

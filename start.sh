@@ -12,4 +12,4 @@ start_display 94
 start_standins "$PWD/stubs/data"
 # Windows finds PartUpdaterBarcode.exe in the program's folder; Mono looks in the current folder
 # (which the file dialogs change) and on the PATH.
-cd 001_PartsUpdate/src/bin/Debug/net48 && PATH="$PWD:$PATH" MONO_IOMAP=all mono PartsUpdate.exe "$@"
+cd PartsUpdate/src/bin/Debug/net48 && PATH="$PWD:$PATH" MONO_IOMAP=all mono PartsUpdate.exe "$@"

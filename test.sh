@@ -14,8 +14,8 @@ start_standins "$TMPDIR/data"
 
 runner=$(ls ~/.nuget/packages/xunit.runner.console/2.9.3/tools/net472/xunit.console.exe)
 passed=0; failed=0
-for t in 001_PartsUpdate/PartsUpdate.Tests/bin/Debug/net48/PartsUpdate.Tests.dll \
-         002_CalteLin/CalteLin.Tests/bin/Debug/net48/CalteLin.Tests.dll; do
+for t in PartsUpdate/PartsUpdate.Tests/bin/Debug/net48/PartsUpdate.Tests.dll \
+         CalteLin/CalteLin.Tests/bin/Debug/net48/CalteLin.Tests.dll; do
   (cd "$(dirname "$t")" && timeout 900 mono "$runner" "$(basename "$t")" -noshadow -parallel none -xml "$TMPDIR/result.xml")
   if [ -f "$TMPDIR/result.xml" ]; then
     line=$(grep -o '<assembly [^>]*>' "$TMPDIR/result.xml")
