@@ -1,4 +1,3 @@
-Imports CalteLin.DownloadLog
 Imports Microsoft.VisualBasic.ControlChars
 Partial Public Class frmMap2
     Inherits System.Windows.Forms.Form
@@ -16,15 +15,8 @@ Partial Public Class frmMap2
     ''' not found, DefaultEntry comes back, or "" when bBlanksOK.
     ''' </summary>
     Public Function GetNewData(ByRef fm As FieldMapper, ByRef FieldLength As Integer, Optional ByRef bBlanksOK As Boolean = False, Optional ByRef bForceDefault As Boolean = False) As String
-        Const DatabaseField As Integer = 1
-        Const SourceFieldNumber As Integer = 2
-        Const UseDefault As Integer = 4
-        Const DefaultEntry As Integer = 5
-        Const UpdateIt As Integer = 0
         Dim r As Integer
         Dim iDataPosition As Integer = -99
-        Dim bFoundIt As Boolean = False
-        Const SourceField As Integer = 3
 
         ' VB's Or evaluates both sides, so DataExists is called even when bForceDefault is True.
         If Functions.DataExists(fm, bBlanksOK) = False Or bForceDefault = True Then
@@ -62,15 +54,6 @@ Partial Public Class frmMap2
     ''' the required set.
     ''' </summary>
     Private Sub SetRequired()
-        Dim t As Boolean = True
-        Dim bFoundIt As Boolean = False
-        Dim NeedPR As Boolean = False
-        Dim ExpectSold As Boolean = False
-        Dim PriceUsed As Boolean = False
-        Dim LPUsed As Boolean = False
-        Dim HavePrice As Boolean = False
-        Dim HaveLP As Boolean = False
-
         ' Both resets must come first; otherwise flags from an earlier option choice would linger.
         ResetRequired()
         ResetUpdateIt()
@@ -123,13 +106,6 @@ Partial Public Class frmMap2
     Private Sub ScanRequired()
         Dim bFields As Boolean = True
         Dim bDefaults As Boolean = True
-        Dim bFoundIt As Boolean = False
-        Dim NeedPR As Boolean = False
-        Dim ExpectSold As Boolean = False
-        Dim PriceUsed As Boolean = False
-        Dim LPUsed As Boolean = False
-        Dim HavePrice As Boolean = False
-        Dim HaveLP As Boolean = False
 
         txtStatus.Text = "Checking required fields"
         ' Lets the status text paint before the check runs.
@@ -424,7 +400,6 @@ Partial Public Class frmMap2
     ''' is not checked.
     ''' </summary>
     Private Function RequirementMet(ByVal fm As FieldMapper) As Boolean
-        Dim s As String = fm.Name
         ' Side effect: any field checked here is marked Required, so the UpdateIt tests below can
         ' mark 16, 17 and 26 even when SetRequired did not.
         fm.Required = True
