@@ -42,7 +42,6 @@ Friend Class INSetup
         'this proc resets new class from values
 
         Dim cm As New SqlCommand
-        Dim parm As New SqlParameter
 
         cm.CommandText = "Setup_IN_Get"
         cm.CommandType = CommandType.StoredProcedure

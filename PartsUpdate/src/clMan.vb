@@ -14,9 +14,9 @@ Public Class clMan
     Public Function Exists(Optional ByVal sManufacturer_Code As String = "") As Integer
         ' An omitted or empty argument keeps the code already set on the property.
         If Not String.IsNullOrEmpty(sManufacturer_Code) Then Me.Manufacturer_Code = sManufacturer_Code
-        Dim sBuilder As String = "Select isnull(Manufacturer_Id,0) from IN_Manufacturer where Manufacturer_Code = @mc"
-        Dim cmd As New SqlCommand(sBuilder, Me.Connection)
-        Dim param As SqlParameter = cmd.Parameters.AddWithValue("@mc", Me.Manufacturer_Code)
+        Dim sSQL As String = "Select isnull(Manufacturer_Id,0) from IN_Manufacturer where Manufacturer_Code = @mc"
+        Dim cmd As New SqlCommand(sSQL, Me.Connection)
+        cmd.Parameters.AddWithValue("@mc", Me.Manufacturer_Code)
         ' With no matching row ExecuteScalar returns Nothing, which CInt turns into 0; isnull
         ' covers only a null column, so both cases give zero.
         Me.Manufacturer_Id = CInt(cmd.ExecuteScalar)
@@ -31,9 +31,9 @@ Public Class clMan
         cmd.Connection = Connection
         cmd.CommandText = "Manufacturer_ADD"
         cmd.CommandType = CommandType.StoredProcedure
-        Dim param As SqlParameter = cmd.Parameters.AddWithValue("@manufacturer_code", Me.Manufacturer_Code)
-        Dim param2 As SqlParameter = cmd.Parameters.AddWithValue("@description", Me.Description)
-        Dim param3 As SqlParameter = cmd.Parameters.AddWithValue("@inactive", Me.Inactive)
+        cmd.Parameters.AddWithValue("@manufacturer_code", Me.Manufacturer_Code)
+        cmd.Parameters.AddWithValue("@description", Me.Description)
+        cmd.Parameters.AddWithValue("@inactive", Me.Inactive)
         cmd.ExecuteNonQuery()
     End Sub
 End Class

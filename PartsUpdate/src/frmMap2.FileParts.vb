@@ -12,9 +12,7 @@ Partial Public Class frmMap2
 
         Dim nPartCount As Integer
         Dim objPart As New clParts
-        Dim objWarehouse As New clWarehouse
         Dim objSupplier As New clSupplier
-        Dim objManufacturer As New clMan
         Dim sCurrentLocation As String
 
 

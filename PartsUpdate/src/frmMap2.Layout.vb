@@ -117,7 +117,6 @@ Partial Public Class frmMap2
         Dim ix As Integer
         Dim sSplit() As String
         Dim sPrefix As String = ""
-        Dim sCheck As String = ""
 
 
         Try
