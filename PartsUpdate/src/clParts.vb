@@ -223,7 +223,6 @@ Public Class clParts
     ''' adds one IN_Part_Unit row for UnitOfMeasureCode and Quantity. Returns the new id.
     ''' </summary>
     Public Function Part_Add() As Integer
-        Dim rows_affected As Integer
         Dim insert_command As New SqlCommand
         insert_command.Connection = PartConnection
         insert_command.CommandType = CommandType.StoredProcedure
@@ -272,7 +271,7 @@ Public Class clParts
         insert_command.Parameters.AddWithValue("@part_Id", 0)
         insert_command.Parameters("@part_id").Direction = ParameterDirection.Output
 
-        rows_affected = insert_command.ExecuteNonQuery
+        insert_command.ExecuteNonQuery()
         Part_Id = CInt(insert_command.Parameters("@part_id").Value)
         insert_command.Dispose()
 
@@ -289,8 +288,6 @@ Public Class clParts
     ''' keep the code the same, set NewPartCode equal to Part_Code before calling.
     ''' </summary>
     Public Sub Part_Update()
-        Dim rows_affected As Integer
-
         Dim update_command As New SqlCommand
         update_command.Connection = PartConnection
         update_command.CommandType = CommandType.StoredProcedure
@@ -338,7 +335,7 @@ Public Class clParts
         update_command.Parameters.AddWithValue("@shipping_weight", 0)
         update_command.Parameters.AddWithValue("@income_account_code", GetGLCode(IncomeAccountCode))
 
-        rows_affected = update_command.ExecuteNonQuery
+        update_command.ExecuteNonQuery()
         update_command.Dispose()
     End Sub
 
@@ -382,11 +379,11 @@ Public Class clParts
     ''' colon, or with a colon at index 0 or 1, is returned unchanged. A Nothing argument throws.
     ''' </summary>
     Private Function GetGLCode(ByVal GL_Desc As String) As String
-        Dim spacePos As Integer = GL_Desc.IndexOf(":")
+        Dim colonPos As Integer = GL_Desc.IndexOf(":")
         ' A colon at index 1 would leave Substring(0, 0), an empty code, so colons at index 0 or 1
         ' return the input as is.
-        If spacePos > 1 Then
-            Return GL_Desc.Substring(0, spacePos - 1)
+        If colonPos > 1 Then
+            Return GL_Desc.Substring(0, colonPos - 1)
         End If
 
         Return GL_Desc
