@@ -6,10 +6,10 @@ Public Class ComboText
     Dim DefStyle As String = "combo"
     Dim bDefRequired As Boolean = False
 
-    Public Delegate Sub DefaultValue_ChangedEventHandler(ByVal DeafultValue As String)
+    Public Delegate Sub DefaultValue_ChangedEventHandler(ByVal DefaultValue As String)
     Public Event DefaultValue_Changed As DefaultValue_ChangedEventHandler
 
-    Private Sub cboDefault_TextChanged(sender As Object, e As System.EventArgs) Handles cboDefault.SelectedIndexChanged
+    Private Sub cboDefault_SelectedIndexChanged(sender As Object, e As System.EventArgs) Handles cboDefault.SelectedIndexChanged
         ' Both boxes raise the same event, even the hidden one. Setting DefaultValue in code raises
         ' it as well. The list's selection is followed, which Mono reports only as an index change.
         RaiseEvent DefaultValue_Changed(cboDefault.Text)

@@ -1,11 +1,11 @@
 Imports System.Data.SqlClient
 
 Public Class FieldMapper
-    Private mstrConnection As SqlConnection ' To hold connection we use to populate Default combo
+    Private mConnection As SqlConnection ' To hold connection we use to populate Default combo
     Private mstrSQLString As String
     Private bRequired As Boolean
     Dim mstrsFields() As String
-    Dim mstriFieldCnt As Integer = 0
+    Dim miFieldCnt As Integer = 0
     Dim currentField As Integer = 0
     Private defaultStyle As String = "combo"
     Private bDefRequired As Boolean = False
@@ -13,18 +13,18 @@ Public Class FieldMapper
     Private defTypeUsed As Integer = 0
 
     Public Event chkUpdate_Clicked(UpdateStatus As Boolean)
-    Public Event Default_Changed(DeafultValue As String)
+    Public Event Default_Changed(DefaultValue As String)
     Public Event Column_Changed(ColumnName As String)
 
     Public Property FieldCount() As Integer
         Get
-            Return mstriFieldCnt
+            Return miFieldCnt
         End Get
         Set(ByVal value As Integer)
-            mstriFieldCnt = value
+            miFieldCnt = value
             ' ReDim gives an upper bound of value, i.e. value + 1 slots. FieldCount = 3 makes
             ' slots 0 to 3. It also builds a fresh array, so fields added earlier are lost.
-            ReDim mstrsFields(mstriFieldCnt)
+            ReDim mstrsFields(miFieldCnt)
         End Set
     End Property
 
@@ -40,8 +40,8 @@ Public Class FieldMapper
         ' The blank first entry puts the fields at indexes 1 and up, so ColumnNumber "0" means no
         ' column chosen.
         cboSource.Items.Add("")
-        ' The loop runs to mstriFieldCnt inclusive, matching the ReDim bound.
-        For I = 0 To mstriFieldCnt
+        ' The loop runs to miFieldCnt inclusive, matching the ReDim bound.
+        For I = 0 To miFieldCnt
             cboSource.Items.Add(mstrsFields(I))
         Next
     End Sub
@@ -114,7 +114,7 @@ Public Class FieldMapper
 
     Public WriteOnly Property Connection() As SqlConnection
         Set(ByVal value As SqlConnection)
-            mstrConnection = value
+            mConnection = value
         End Set
     End Property
 
@@ -149,8 +149,6 @@ Public Class FieldMapper
         ' Function to format the displayed default value into the default for 
         ' the database, typrequest removes description from the value before
         ' populating the database.  This is where typrequest pulls it back out.
-        Dim strReturn As String = ""
-
         ' Split and return ID if necessary
         If defTypeUsed = 3 Or defTypeUsed = 4 Or defTypeUsed = 5 Or defTypeUsed = 6 Then
             Dim idx As Integer = cboDefault.DefaultValue.IndexOf(":")
@@ -163,17 +161,16 @@ Public Class FieldMapper
                 Return cboDefault.DefaultValue.Substring(0, idx - 1)
             End If
         Else
-            strReturn = cboDefault.DefaultValue
-            Return strReturn
+            Return cboDefault.DefaultValue
         End If
     End Function
 
     Public Sub FillDefault()
         ' The connection is closed and disposed at the end, so Connection must be set again before
         ' another fill.
-        mstrConnection.Open()
+        mConnection.Open()
         Try
-            Dim Cmd As New SqlCommand(mstrSQLString, mstrConnection)
+            Dim Cmd As New SqlCommand(mstrSQLString, mConnection)
             Dim dr As SqlDataReader = Cmd.ExecuteReader
             cboDefault.cboDefault.Items.Clear()
             Do While dr.Read
@@ -186,8 +183,8 @@ Public Class FieldMapper
             LAS("WriteLine", "Error in PopItemCode" & vbCrLf & Err.Number & vbCrLf & Err.Description)
             bErrors = True
         End Try
-        mstrConnection.Close()
-        mstrConnection.Dispose()
+        mConnection.Close()
+        mConnection.Dispose()
     End Sub
 
     Public Sub ResetSource()
@@ -245,9 +242,9 @@ Public Class FieldMapper
                 cboDefault.DefaultStyle = "combo"
                 cboDefault.cboDefault.Items.Clear()
 
-                ' ExecuteReader needs mstrConnection to be open already. InitDefault never opens
+                ' ExecuteReader needs mConnection to be open already. InitDefault never opens
                 ' it, unlike FillDefault.
-                Dim Cmd As New SqlCommand(defString, mstrConnection)
+                Dim Cmd As New SqlCommand(defString, mConnection)
                 Using dr As SqlDataReader = Cmd.ExecuteReader
                     Do While dr.Read
                         ' The first column is the code and the second the description. The
@@ -273,7 +270,7 @@ Order by ac.Account_Code
 "
                 cboDefault.cboDefault.Items.Clear()
 
-                Dim Cmd As New SqlCommand(defString, mstrConnection)
+                Dim Cmd As New SqlCommand(defString, mConnection)
                 Using dr As SqlDataReader = Cmd.ExecuteReader
                     Do While dr.Read
                         If dr(0) = dr(1) Or dr(1) = "" Then
@@ -296,7 +293,7 @@ Order by ac.Account_Code
 "
                 cboDefault.cboDefault.Items.Clear()
 
-                Dim Cmd As New SqlCommand(defString, mstrConnection)
+                Dim Cmd As New SqlCommand(defString, mConnection)
                 Using dr As SqlDataReader = Cmd.ExecuteReader
                     Do While dr.Read
                         If dr(0) = dr(1) Or dr(1) = "" Then
@@ -319,7 +316,7 @@ Order by ac.Account_Code
 "
                 cboDefault.cboDefault.Items.Clear()
 
-                Dim Cmd As New SqlCommand(defString, mstrConnection)
+                Dim Cmd As New SqlCommand(defString, mConnection)
                 Using dr As SqlDataReader = Cmd.ExecuteReader
                     ' Listed ahead of the query rows, so PrepDefault turns it into "N/A".
                     cboDefault.cboDefault.Items.Add("N/A : None Selected")
@@ -345,7 +342,7 @@ Order by ac.Account_Code
         End Select
     End Sub
 
-    Private Sub cboSource_TextChanged(sender As Object, e As EventArgs) Handles cboSource.SelectedIndexChanged
+    Private Sub cboSource_SelectedIndexChanged(sender As Object, e As EventArgs) Handles cboSource.SelectedIndexChanged
         ' Picking a column ticks the update box, but clearing it does not untick it. The host is
         ' told of every change, blank included. Mono reports a list's selection only as an index
         ' change.
@@ -355,7 +352,7 @@ Order by ac.Account_Code
         RaiseEvent Column_Changed(cboSource.Text)
     End Sub
 
-    Private Sub cboDefault_DefaultValue_Changed(DeafultValue As String) Handles cboDefault.DefaultValue_Changed
+    Private Sub cboDefault_DefaultValue_Changed(DefaultValue As String) Handles cboDefault.DefaultValue_Changed
         ' A non-blank default ticks the update box, in the same way as choosing a source column.
         If Not cboDefault.DefaultValue = "" Then
             chkUpdate.Checked = True
