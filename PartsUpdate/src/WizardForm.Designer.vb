@@ -37,9 +37,9 @@ Partial Class WizardForm
     Public WithEvents txtCount As System.Windows.Forms.TextBox
     Public WithEvents cmbVendor As System.Windows.Forms.ComboBox
     Public WithEvents GroupBox2 As System.Windows.Forms.GroupBox
-    Public WithEvents _Option1_2 As System.Windows.Forms.RadioButton
-    Public WithEvents _Option1_1 As System.Windows.Forms.RadioButton
-    Public WithEvents _Option1_0 As System.Windows.Forms.RadioButton
+    Public WithEvents optIgnoreDiscontinued As System.Windows.Forms.RadioButton
+    Public WithEvents optNotDiscontinued As System.Windows.Forms.RadioButton
+    Public WithEvents optDiscontinued As System.Windows.Forms.RadioButton
     Public WithEvents txtPN As System.Windows.Forms.TextBox
     Public WithEvents txtMPN As System.Windows.Forms.TextBox
     Public WithEvents Label6 As System.Windows.Forms.Label
@@ -82,9 +82,9 @@ Partial Class WizardForm
         Me.txtCount = New System.Windows.Forms.TextBox()
         Me.cmbVendor = New System.Windows.Forms.ComboBox()
         Me.GroupBox2 = New System.Windows.Forms.GroupBox()
-        Me._Option1_2 = New System.Windows.Forms.RadioButton()
-        Me._Option1_1 = New System.Windows.Forms.RadioButton()
-        Me._Option1_0 = New System.Windows.Forms.RadioButton()
+        Me.optIgnoreDiscontinued = New System.Windows.Forms.RadioButton()
+        Me.optNotDiscontinued = New System.Windows.Forms.RadioButton()
+        Me.optDiscontinued = New System.Windows.Forms.RadioButton()
         Me.txtPN = New System.Windows.Forms.TextBox()
         Me.txtMPN = New System.Windows.Forms.TextBox()
         Me.Label6 = New System.Windows.Forms.Label()
@@ -342,9 +342,9 @@ Partial Class WizardForm
         'GroupBox2
         '
         Me.GroupBox2.BackColor = System.Drawing.SystemColors.Control
-        Me.GroupBox2.Controls.Add(Me._Option1_2)
-        Me.GroupBox2.Controls.Add(Me._Option1_1)
-        Me.GroupBox2.Controls.Add(Me._Option1_0)
+        Me.GroupBox2.Controls.Add(Me.optIgnoreDiscontinued)
+        Me.GroupBox2.Controls.Add(Me.optNotDiscontinued)
+        Me.GroupBox2.Controls.Add(Me.optDiscontinued)
         Me.GroupBox2.Font = New System.Drawing.Font("Arial", 8.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.GroupBox2.ForeColor = System.Drawing.SystemColors.ControlText
         Me.GroupBox2.Location = New System.Drawing.Point(218, 120)
@@ -354,51 +354,51 @@ Partial Class WizardForm
         Me.GroupBox2.TabIndex = 24
         Me.GroupBox2.TabStop = False
         '
-        '_Option1_2
+        'optIgnoreDiscontinued
         '
-        Me._Option1_2.BackColor = System.Drawing.SystemColors.Control
-        Me._Option1_2.Cursor = System.Windows.Forms.Cursors.Default
-        Me._Option1_2.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me._Option1_2.ForeColor = System.Drawing.SystemColors.ControlText
-        Me._Option1_2.Location = New System.Drawing.Point(12, 64)
-        Me._Option1_2.Name = "_Option1_2"
-        Me._Option1_2.RightToLeft = System.Windows.Forms.RightToLeft.No
-        Me._Option1_2.Size = New System.Drawing.Size(165, 17)
-        Me._Option1_2.TabIndex = 12
-        Me._Option1_2.TabStop = True
-        Me._Option1_2.Text = "Ignore"
-        Me._Option1_2.UseVisualStyleBackColor = False
+        Me.optIgnoreDiscontinued.BackColor = System.Drawing.SystemColors.Control
+        Me.optIgnoreDiscontinued.Cursor = System.Windows.Forms.Cursors.Default
+        Me.optIgnoreDiscontinued.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.optIgnoreDiscontinued.ForeColor = System.Drawing.SystemColors.ControlText
+        Me.optIgnoreDiscontinued.Location = New System.Drawing.Point(12, 64)
+        Me.optIgnoreDiscontinued.Name = "optIgnoreDiscontinued"
+        Me.optIgnoreDiscontinued.RightToLeft = System.Windows.Forms.RightToLeft.No
+        Me.optIgnoreDiscontinued.Size = New System.Drawing.Size(165, 17)
+        Me.optIgnoreDiscontinued.TabIndex = 12
+        Me.optIgnoreDiscontinued.TabStop = True
+        Me.optIgnoreDiscontinued.Text = "Ignore"
+        Me.optIgnoreDiscontinued.UseVisualStyleBackColor = False
         '
-        '_Option1_1
+        'optNotDiscontinued
         '
-        Me._Option1_1.BackColor = System.Drawing.SystemColors.Control
-        Me._Option1_1.Checked = True
-        Me._Option1_1.Cursor = System.Windows.Forms.Cursors.Default
-        Me._Option1_1.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me._Option1_1.ForeColor = System.Drawing.SystemColors.ControlText
-        Me._Option1_1.Location = New System.Drawing.Point(12, 40)
-        Me._Option1_1.Name = "_Option1_1"
-        Me._Option1_1.RightToLeft = System.Windows.Forms.RightToLeft.No
-        Me._Option1_1.Size = New System.Drawing.Size(165, 17)
-        Me._Option1_1.TabIndex = 11
-        Me._Option1_1.TabStop = True
-        Me._Option1_1.Text = "No"
-        Me._Option1_1.UseVisualStyleBackColor = False
+        Me.optNotDiscontinued.BackColor = System.Drawing.SystemColors.Control
+        Me.optNotDiscontinued.Checked = True
+        Me.optNotDiscontinued.Cursor = System.Windows.Forms.Cursors.Default
+        Me.optNotDiscontinued.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.optNotDiscontinued.ForeColor = System.Drawing.SystemColors.ControlText
+        Me.optNotDiscontinued.Location = New System.Drawing.Point(12, 40)
+        Me.optNotDiscontinued.Name = "optNotDiscontinued"
+        Me.optNotDiscontinued.RightToLeft = System.Windows.Forms.RightToLeft.No
+        Me.optNotDiscontinued.Size = New System.Drawing.Size(165, 17)
+        Me.optNotDiscontinued.TabIndex = 11
+        Me.optNotDiscontinued.TabStop = True
+        Me.optNotDiscontinued.Text = "No"
+        Me.optNotDiscontinued.UseVisualStyleBackColor = False
         '
-        '_Option1_0
+        'optDiscontinued
         '
-        Me._Option1_0.BackColor = System.Drawing.SystemColors.Control
-        Me._Option1_0.Cursor = System.Windows.Forms.Cursors.Default
-        Me._Option1_0.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me._Option1_0.ForeColor = System.Drawing.SystemColors.ControlText
-        Me._Option1_0.Location = New System.Drawing.Point(12, 16)
-        Me._Option1_0.Name = "_Option1_0"
-        Me._Option1_0.RightToLeft = System.Windows.Forms.RightToLeft.No
-        Me._Option1_0.Size = New System.Drawing.Size(165, 17)
-        Me._Option1_0.TabIndex = 10
-        Me._Option1_0.TabStop = True
-        Me._Option1_0.Text = "Yes"
-        Me._Option1_0.UseVisualStyleBackColor = False
+        Me.optDiscontinued.BackColor = System.Drawing.SystemColors.Control
+        Me.optDiscontinued.Cursor = System.Windows.Forms.Cursors.Default
+        Me.optDiscontinued.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.optDiscontinued.ForeColor = System.Drawing.SystemColors.ControlText
+        Me.optDiscontinued.Location = New System.Drawing.Point(12, 16)
+        Me.optDiscontinued.Name = "optDiscontinued"
+        Me.optDiscontinued.RightToLeft = System.Windows.Forms.RightToLeft.No
+        Me.optDiscontinued.Size = New System.Drawing.Size(165, 17)
+        Me.optDiscontinued.TabIndex = 10
+        Me.optDiscontinued.TabStop = True
+        Me.optDiscontinued.Text = "Yes"
+        Me.optDiscontinued.UseVisualStyleBackColor = False
         '
         'txtPN
         '

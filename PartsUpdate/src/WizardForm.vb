@@ -150,9 +150,9 @@ Public Class WizardForm
     End Sub
 
     Private Sub chooseExcel()
-        Dim test As String = ""
+        Dim sTask As String = ""
         Try
-            test = "Calling open file dialog"
+            sTask = "Calling open file dialog"
             CD1Open.DefaultExt = "csv"
             CD1Open.Title = "Open"
             CD1Open.Filter = "Comma Seperated Values (*.csv)|*.csv|Excel spreadsheets (*.xls*)|*.xls*"
@@ -163,25 +163,25 @@ Public Class WizardForm
                 Exit Sub
             End If
             LAS("WriteLine", "Opening " & sFile)
-            test = "Opening file"
+            sTask = "Opening file"
         Catch
-            MsgBox(test & " " & Err.Number & " " & Err.Description, MsgBoxStyle.Critical)
-            LAS("WriteLine", test & " " & Err.Number & " " & Err.Description)
+            MsgBox(sTask & " " & Err.Number & " " & Err.Description, MsgBoxStyle.Critical)
+            LAS("WriteLine", sTask & " " & Err.Number & " " & Err.Description)
         End Try
     End Sub
 
     Private Function VersionCheck(ByVal sVersion As String) As Boolean
         VersionCheck = False
         On Error GoTo Done
-        Dim junk() As String = sVersion.Split(".")
-        Dim nMajor As String = junk(0)
-        Dim nMinor As String = junk(1)
-        Dim nBuild As Integer = junk(3)
-        If nMajor = "5" And nMinor = "7" And nBuild >= 26 Then
+        Dim asVersion() As String = sVersion.Split(".")
+        Dim sMajor As String = asVersion(0)
+        Dim sMinor As String = asVersion(1)
+        Dim nBuild As Integer = asVersion(3)
+        If sMajor = "5" And sMinor = "7" And nBuild >= 26 Then
             Return True
         Else
-            ' nMinor is compared as a string, so the ordering is by text, not by number.
-            If nMajor = "6" And nMinor >= "0" And nBuild >= 1 Then
+            ' sMinor is compared as a string, so the ordering is by text, not by number.
+            If sMajor = "6" And sMinor >= "0" And nBuild >= 1 Then
                 VersionCheck = True
             End If
         End If
@@ -313,9 +313,9 @@ Done:
     End Sub
 
     Sub OpenExcelFile()
-        Dim test As String = ""
+        Dim sTask As String = ""
         Try
-            test = "Opening Excel File"
+            sTask = "Opening Excel File"
             ' Excel is late-bound, so it must be installed. The workbook stays open until MakeCSV
             ' closes it, or Previous or Cancel quits Excel.
             oExcel = CreateObject("Excel.Application")
@@ -323,17 +323,17 @@ Done:
             LAS("WriteLine", "Version " & oExcel.Version)
             Frame1.Text = "Worksheets in " & sFile
             LAS("WriteLine", "Listing sheets:")
-            test = "Listing sheets"
+            sTask = "Listing sheets"
             List1.Items.Clear()
             ' The sheet names listed here are matched by name in MakeCSV.
             For Each oSheet In oBook.Worksheets
                 List1.Items.Add(oSheet.Name)
                 LAS("WriteLine", vbTab & oSheet.Name)
             Next
-            test = "Done listing sheets"
+            sTask = "Done listing sheets"
         Catch
-            MsgBox(test & " " & Err.Number & " " & Err.Description, MsgBoxStyle.Critical)
-            LAS("WriteLine", test & " " & Err.Number & " " & Err.Description)
+            MsgBox(sTask & " " & Err.Number & " " & Err.Description, MsgBoxStyle.Critical)
+            LAS("WriteLine", sTask & " " & Err.Number & " " & Err.Description)
         End Try
     End Sub
     Private Sub MakeCSV()
@@ -430,16 +430,13 @@ Done:
         sQuery = "select distinct Vendor from PSA_Import where Vendor is not null order by Vendor"
         Using cmd = New SqlCommand(sQuery, cnn)
             Dim dr As IDataReader = cmd.ExecuteReader
-            Dim b As Boolean
             cmbVendor.Items.Clear()
             ' "No Vendor" is listed first and is turned into "Vendor is null" by CreateWhere. The
             ' query below returns only non-null vendors, so that choice is the only way to pick
             ' them.
             cmbVendor.Items.Add("No Vendor")
-            b = dr.Read
-            While b
+            While dr.Read
                 cmbVendor.Items.Add(dr.Item(0))
-                b = dr.Read
             End While
         End Using
         cnn.Close()
@@ -483,7 +480,7 @@ Done:
             End If
         End If
 
-        If _Option1_0.Checked Then
+        If optDiscontinued.Checked Then
             If CreateWhere.Length > 6 Then
                 CreateWhere = CreateWhere & " and Discontinue = 1"
             Else
@@ -491,7 +488,7 @@ Done:
             End If
         End If
 
-        If _Option1_1.Checked Then
+        If optNotDiscontinued.Checked Then
             If CreateWhere.Length > 6 Then
                 CreateWhere = CreateWhere & " and Discontinue = 0"
             Else
