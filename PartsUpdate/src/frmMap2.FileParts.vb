@@ -313,8 +313,7 @@ NextPart:
             cmdUpdate.Enabled = False
         End If
         cmdCancel.Text = "Done"
-        ' Index 6 is the seventh tab page.
-        TabMap.SelectedTab = TabMap.TabPages.Item(6)
+        TabMap.SelectedTab = TabLog
         If bErrors = True Then
             txtStatus.Text = nPartCount.ToString & " Parts updated with errors. Check " & LogFile & " for details."
             MsgBox(nPartCount.ToString & " Parts updated with errors. Check " & LogFile & " for details.", MsgBoxStyle.Exclamation)
