@@ -245,11 +245,9 @@ Module Module1
         ' A missing subkey or value name gives "".
         If R Is Nothing Then Return ""
         s = R.GetValue(Name, "")
-        GetRegSetting = s
         R.Close()
         R = Nothing
         GetRegSetting = s
-        Exit Function
 
     End Function
 
