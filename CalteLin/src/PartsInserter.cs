@@ -67,7 +67,7 @@ namespace CalteLin
 
             // One command per part; the first failing row stops the loop and returns false,
             // keeping rows already inserted.
-            foreach (var node in xmlNodeList)
+            foreach (XmlNode node in xmlNodeList)
             using (var cmd = connection.CreateCommand())
             {
                 try
@@ -81,48 +81,48 @@ namespace CalteLin
 
                     // PartId is the first attribute's value whatever its name; a part with no
                     // attributes throws and ends the import.
-                    cmd.Parameters.AddWithValue("PartId", ((XmlNode) node).Attributes[0].Value);
+                    cmd.Parameters.AddWithValue("PartId", node.Attributes[0].Value);
                     this._AddChildParameter(
                         cmd,
                         "vendor",
-                        (XmlNode) node, 
+                        node, 
                         (s) => { return _TrimAndLimitLength(s, 124); });
                     this._AddChildParameter(
                         cmd,
                         "manPartNo",
-                        (XmlNode)node, 
+                        node, 
                         (s) => { return _TrimAndLimitLength(s, 126); });
                     this._AddChildParameter(
                         cmd,
                         "partNo",
-                        (XmlNode)node, 
+                        node, 
                         (s) => { return _TrimAndLimitLength(s, 126); });
                     // The catalog writes prices with a dot whatever the machine's locale.
                     this._AddChildParameter(
                         cmd,
                         "price", 
-                        (XmlNode)node, 
+                        node, 
                         (s) => { return decimal.Parse(s, CultureInfo.InvariantCulture); });
                     this._AddChildParameter(
                         cmd,
                         "desc",
-                        (XmlNode)node, 
+                        node, 
                         (s) => { return _TrimAndLimitLength(s, 248); });
                     this._AddChildParameter(
                         cmd,
                         "msrp",
-                        (XmlNode)node, 
+                        node, 
                         (s) => { return decimal.Parse(s, CultureInfo.InvariantCulture); });
                     this._AddChildParameter(
                         cmd,
                         "discontinue",
-                        (XmlNode)node, 
+                        node, 
                         Boolean.Parse);
                     // Timestamps are converted to local time before storage.
                     this._AddChildParameter(
                         cmd,
                         "lastModified",
-                        (XmlNode)node, 
+                        node, 
                         (s) => { return XmlConvert.ToDateTime(s, XmlDateTimeSerializationMode.Local); });
 
                     cmd.ExecuteNonQuery();
