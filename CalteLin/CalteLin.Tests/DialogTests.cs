@@ -27,7 +27,7 @@ namespace CalteLin.Tests
         [Fact]
         public void ShowDialog_ShowsTheSavedSettingsAndSavesEditsOnClose()
         {
-            new Serializer().WriteSetttings(new DownloadSettings { UrlFormatString = "http://127.0.0.1:18080/catalog/{0}?access-key={1}", CustomerCode = "111", CustomerId = "k" });
+            new Serializer().WriteSettings(new DownloadSettings { UrlFormatString = "http://127.0.0.1:18080/catalog/{0}?access-key={1}", CustomerCode = "111", CustomerId = "k" });
             var service = new CalteLinService();
             var finished = false;
             service.FinishedDownloading += () => finished = true;

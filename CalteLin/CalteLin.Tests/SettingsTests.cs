@@ -29,7 +29,7 @@ namespace CalteLin.Tests
             first.CustomerCode = "222";
             first.TimeoutMinutes = 3;
             first.ConnectionString = "Data Source=x";
-            serializer.WriteSetttings(first);
+            serializer.WriteSettings(first);
             var again = serializer.ReadSettings();
             Assert.Equal("222", again.CustomerCode);
             Assert.Equal(3, again.TimeoutMinutes);

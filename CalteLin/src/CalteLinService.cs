@@ -130,7 +130,7 @@ namespace CalteLin
             try
             {
                 var serializer = new Serializer();
-                serializer.WriteSetttings(settings);
+                serializer.WriteSettings(settings);
             }
             catch (Exception)
             {

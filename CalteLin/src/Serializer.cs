@@ -23,7 +23,7 @@ namespace CalteLin
             {
                 var settings = DownloadSettings.NewExampleSettings();
                 // A first run writes the example file so the user has a file to edit.
-                WriteSetttings(settings);
+                WriteSettings(settings);
                 return settings;
             }
 
@@ -38,7 +38,7 @@ namespace CalteLin
             }
         }
 
-        public void WriteSetttings(DownloadSettings settings)
+        public void WriteSettings(DownloadSettings settings)
         {
             var serializer = new XmlSerializer(settings.GetType());
             // StreamWriter overwrites the whole file.
