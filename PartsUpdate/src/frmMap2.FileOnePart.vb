@@ -25,7 +25,7 @@ Partial Public Class frmMap2
         Dim sCode As String
         Dim oUDef As New clPart_Userdef
         Dim newsupp As Boolean
-        Dim iSuppCnt As Integer = 0
+        Dim iSuppId As Integer = 0
         Dim PayThis As Decimal
         Dim sFieldLast As String
 
@@ -543,8 +543,8 @@ Partial Public Class frmMap2
             oSupp.Quantity = CInt(qty)
 
             ' SupplierExists returns the id of the matching supplier row, or 0 when there is none.
-            iSuppCnt = oSupp.SupplierExists()
-            If iSuppCnt = 0 Then newsupp = True Else newsupp = False
+            iSuppId = oSupp.SupplierExists()
+            If iSuppId = 0 Then newsupp = True Else newsupp = False
 
             ' Supplier fields are copied for an existing supplier, or for a new one when adding new
             ' suppliers is selected.
